@@ -1,0 +1,251 @@
+Option Strict Off
+Option Explicit On
+
+Imports VB = Microsoft.VisualBasic
+Imports Microsoft.VisualBasic.Compatibility
+Imports BeckhoffModule
+Imports Siemens840
+
+Partial Friend Class frmMain
+	Inherits System.Windows.Forms.Form
+
+	'=========================================================
+	'Menus events
+	'=========================================================
+    Public Sub mnuFileComp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFileComp.Click
+        ' Runs before any compensation file is read, so it comes ahead of every branch below.
+        CheckSave()
+
+        ' The controller is chosen by the combo box's exact display text, so these strings must
+        ' match its entries character for character. Text that matches none of them does nothing,
+        ' with no message.
+        If cmbCType.Text = "Heidenhain ND 7xx" Then
+            ' The button handlers are called directly, with the button as sender and empty event
+            ' arguments, so this path does the same as clicking that button.
+            cmdH7CompFile_Click(cmdH7CompFile, New System.EventArgs())
+        ElseIf cmbCType.Text = "Heidenhain ND 2xx B" Then
+            cmdH2CompFile_Click(cmdH2CompFile, New System.EventArgs())
+        ElseIf cmbCType.Text = "Beckhoff TwinCAT CNC" Then
+            ReadFileBeckhoff(BeckhoffOldCompensation)
+        ElseIf cmbCType.Text = "Siemens 840D" Then
+            ReadFile840D(S840DOldCompensation)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Each Popup handler forwards to its Click handler with the same arguments, so the action also
+    ''' runs when the menu opens.
+    ''' </summary>
+    Public Sub mnuFileExit_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFileExit.Popup
+        mnuFileExit_Click(eventSender, eventArgs)
+    End Sub
+
+    Public Sub mnuFileExit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFileExit.Click
+        Me.Close()
+    End Sub
+
+    Public Sub mnuFileOpen_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFileOpen.Popup
+        mnuFileOpen_Click(eventSender, eventArgs)
+    End Sub
+
+    Public Sub mnuFileOpen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFileOpen.Click
+        OpenMFile()
+    End Sub
+
+    Public Sub mnuFileSave_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFileSave.Popup
+        mnuFileSave_Click(eventSender, eventArgs)
+    End Sub
+
+    Public Sub mnuFileSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFileSave.Click
+        SaveComp()
+    End Sub
+
+    Public Sub mnuHelpAbout_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelpAbout.Popup
+        mnuHelpAbout_Click(eventSender, eventArgs)
+    End Sub
+
+    Public Sub mnuHelpAbout_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelpAbout.Click
+            frmAbout.DefInstance.ShowDialog()
+    End Sub
+
+    Public Sub mnuHelpContents_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelpContents.Popup
+        mnuHelpContents_Click(eventSender, eventArgs)
+    End Sub
+
+    Public Sub mnuHelpContents_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelpContents.Click
+            ' The help file is looked for in the application folder under this fixed name.
+            System.Diagnostics.Process.Start(VB6.GetPath & "\DraveRa.pdf")
+    End Sub
+
+    Public Sub mnuReceiveAuto_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuReceiveAuto.Popup
+        mnuReceiveAuto_Click(eventSender, eventArgs)
+    End Sub
+
+    Public Sub mnuReceiveAuto_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuReceiveAuto.Click
+        On Error GoTo PROC_ERR
+
+        frmAutoRecType.DefInstance.ShowDialog()
+
+        ' The transfer starts only when the dialog sets mblnOK. Cancelling leaves everything
+        ' unchanged.
+        If frmAutoRecType.DefInstance.mblnOK Then
+            mfAutoCom(frmAutoRecType.DefInstance.mintAutoComType)
+        End If
+
+PROC_EXIT:
+        Exit Sub
+
+' Any error in the dialog or the transfer is reported once, and the handler then exits.
+PROC_ERR:
+            ShowError()
+            Resume PROC_EXIT
+    End Sub
+
+    Public Sub mnuSendAuto_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSendAuto.Popup
+        mnuSendAuto_Click(eventSender, eventArgs)
+    End Sub
+
+    Public Sub mnuSendAuto_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSendAuto.Click
+        On Error GoTo PROC_ERR
+
+        ' Sending always starts with SendUnknown. Only receiving asks the user for a transfer
+        ' type.
+        mfAutoCom(GENERAL.AutoTransType.SendUnknown)
+
+PROC_EXIT:
+        Exit Sub
+
+PROC_ERR:
+            ShowError()
+            Resume PROC_EXIT
+    End Sub
+
+    Public Sub mParameters_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mParameters.Popup
+        mParameters_Click(eventSender, eventArgs)
+    End Sub
+
+    Public Sub mParameters_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mParameters.Click
+        ReadFile()
+    End Sub
+
+    Public Sub mReceive_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mReceive.Popup
+        mReceive_Click(eventSender, eventArgs)
+    End Sub
+
+    Public Sub mReceive_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mReceive.Click
+        ReceiveRS()
+    End Sub
+
+    Public Sub mSelectInch_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mSelectInch.Popup
+        mSelectInch_Click(eventSender, eventArgs)
+    End Sub
+
+    Public Sub mSelectInch_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mSelectInch.Click
+        ' This only selects the unit. Unlike mToInch, it does not call CheckSave or clear the
+        ' results.
+        Call SelectMeasUnit("inch")
+    End Sub
+
+    Public Sub mSelectmm_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mSelectmm.Popup
+        mSelectmm_Click(eventSender, eventArgs)
+    End Sub
+
+    Public Sub mSelectmm_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mSelectmm.Click
+        Call SelectMeasUnit("mm")
+    End Sub
+
+    Public Sub mSend_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mSend.Popup
+        mSend_Click(eventSender, eventArgs)
+    End Sub
+
+    Public Sub mSend_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mSend.Click
+        SendRS()
+    End Sub
+
+    Public Sub mToInch_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mToInch.Popup
+        mToInch_Click(eventSender, eventArgs)
+    End Sub
+
+    Public Sub mToInch_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mToInch.Click
+        On Error GoTo PROC_ERR
+
+        ' The steps run in this order: CheckSave first, then the unit change, then the results are
+        ' cleared. An error skips the remaining steps and goes to ShowError.
+        CheckSave()
+        ChangeMeasUnit("inch")
+        ClearResults()
+
+PROC_EXIT:
+        Exit Sub
+
+PROC_ERR:
+            ShowError()
+            Resume PROC_EXIT
+    End Sub
+
+    Public Sub mTomm_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mTomm.Popup
+        mTomm_Click(eventSender, eventArgs)
+    End Sub
+
+    Public Sub mTomm_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mTomm.Click
+        On Error GoTo PROC_ERR
+
+        ' Same order as the inch conversion. The results are cleared only after the unit change
+        ' has finished.
+        CheckSave()
+        ChangeMeasUnit("mm")
+        ClearResults()
+
+PROC_EXIT:
+        Exit Sub
+
+PROC_ERR:
+            ShowError()
+            Resume PROC_EXIT
+    End Sub
+
+	'=========================================================
+	'Toolbar menu
+	'=========================================================
+    Private Sub tlbMain_ButtonClick(ByVal eventSender As System.Object, ByVal eventArgs As AxMSComctlLib.IToolbarEvents_ButtonClickEvent) Handles tlbMain.ButtonClick
+        On Error GoTo PROC_ERR
+
+        ' Keys must match the toolbar button keys exactly. An unknown key falls through and
+        ' nothing happens.
+        Select Case eventArgs.button.Key
+            Case "OPEN_FILE"
+                OpenMFile()
+            Case "CALCULATE"
+                CalcComp()
+            Case "SAVE"
+                SaveComp()
+            Case "SEND_RS"
+                SendRS()
+            Case "RECEIVE_RS"
+                ReceiveRS()
+            Case "AUTOSEND"
+                mfAutoCom(GENERAL.AutoTransType.SendUnknown)
+            Case "AUTORECEIVE"
+                Call frmAutoRecType.DefInstance.ShowDialog()
+                If frmAutoRecType.DefInstance.mblnOK Then
+                    mfAutoCom(frmAutoRecType.DefInstance.mintAutoComType)
+                End If
+                ' The dialog is closed only after mblnOK and mintAutoComType have been read from
+                ' it.
+                frmAutoRecType.DefInstance.Close()
+            Case "READ_FILE"
+                ReadFile()
+            Case "EXIT"
+                Me.Close()
+        End Select
+
+PROC_EXIT:
+        Exit Sub
+
+' Unlike the menu handlers, this path does not call ShowError, so any error here ends the handler
+' without a message.
+PROC_ERR:
+            Resume PROC_EXIT
+    End Sub
+
+End Class
