@@ -720,6 +720,18 @@ ErrHandler:
 
 	End Sub
 
+	Public Sub ChgCtrlMeasUnit(ByVal ctlCurrent As System.Windows.Forms.Control, ByVal sUnit As String)
+		' Relabel the unit labels ("(mm)") of the form, frames included
+
+		Dim Element As System.Windows.Forms.Control
+
+		For Each Element In ctlCurrent.Controls
+			If Element.Name.StartsWith("_lblUnitmm") Then Element.Text = "(" & sUnit & ")"
+			ChgCtrlMeasUnit(Element, sUnit)
+		Next Element
+
+	End Sub
+
 	Public Function strTNC(ByVal numValue As Double, ByVal Digits As Short) As String
 		' Convert numeric value to TNC format: "+/-nnnn,ddd"
 

@@ -666,4 +666,42 @@ Partial Module CalcModule
         strValue = strValue.Replace(",", ".")
         Return Convert.ToDouble(strValue, CultureInfo.InvariantCulture)
     End Function
+    ''' <summary>
+    ''' Returns the value of a Fanuc parameter line: for axis 0 the value after "P" on a line without
+    ''' axes, else the value after "A" &amp; axis and "P". Blanks before the value are skipped; it ends at a
+    ''' blank, the next "A", ";" or the end of the line. Nothing when the line has no such value.
+    ''' </summary>
+    Public Function ReadFanucParameter(ByVal strLine As String, ByVal intAxis As Integer) As String
+        Dim intPos As Integer
+        Dim intEnd As Integer
+        Dim strTag As String
+
+        strLine = strLine.ToUpper
+        If intAxis = 0 Then
+            intPos = strLine.IndexOf("P")
+        Else
+            strTag = "A" & intAxis
+            intPos = strLine.IndexOf(strTag)
+            ' A1 must not be found inside A10
+            Do While intPos >= 0
+                intEnd = intPos + strTag.Length
+                If intEnd >= strLine.Length OrElse Not Char.IsDigit(strLine.Chars(intEnd)) Then Exit Do
+                intPos = strLine.IndexOf(strTag, intEnd)
+            Loop
+            If intPos < 0 Then Return Nothing
+            intPos = intPos + strTag.Length
+            Do While intPos < strLine.Length AndAlso strLine.Chars(intPos) = " "c
+                intPos = intPos + 1
+            Loop
+            If intPos >= strLine.Length OrElse strLine.Chars(intPos) <> "P"c Then Return Nothing
+        End If
+        If intPos < 0 Then Return Nothing
+        intPos = intPos + 1
+        Do While intPos < strLine.Length AndAlso strLine.Chars(intPos) = " "c
+            intPos = intPos + 1
+        Loop
+        intEnd = strLine.IndexOfAny(New Char() {" "c, "A"c, ";"c}, intPos)
+        If intEnd < 0 Then intEnd = strLine.Length
+        Return strLine.Substring(intPos, intEnd - intPos)
+    End Function
 End Module

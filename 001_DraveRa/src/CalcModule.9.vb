@@ -338,7 +338,7 @@ MSGerror:
         filNr = FreeFile()
         FileOpen(filNr, fName, OpenMode.Input)
         'Input text to array (row by row)
-        While Not EOF(1)
+        While Not EOF(filNr)
             c = InputString(filNr, 1)
             If c <> Chr(10) Then
                 strMemory = strMemory & c

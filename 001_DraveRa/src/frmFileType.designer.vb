@@ -72,6 +72,8 @@ Partial Class frmFileType
 		Me.lstFiletype.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.lstFiletype.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.lstFiletype.ItemHeight = 14
+		' One row per MeasureFileType, in the order of its values: the row index is the file type.
+		Me.lstFiletype.Items.AddRange(New Object() {"VML", "HP 5529A", "Renishaw ML10", "Optodyne", "Jena", "HP 10747A v1", "HP 10747A v3", "Keysight E1733A v1", "ASCII E1733A", "List", "API", "Renishaw Carto"})
 		Me.lstFiletype.Location = New System.Drawing.Point(8, 28)
 		Me.lstFiletype.Name = "lstFiletype"
 		Me.lstFiletype.RightToLeft = System.Windows.Forms.RightToLeft.No

@@ -530,6 +530,77 @@ cmbCType_ErrorHandler:
         frmBeckhoff.Visible = False
     End Sub
 
+    ''' <summary>
+    ''' Shows the frame of the chosen controller type, fills its axis and table lists and enables
+    ''' the menus that apply to it.
+    ''' </summary>
+    Private Sub EnableDisableControls()
+        Dim i As Short
+        Dim shtAxes As Short
+
+        HideAll()
+        Select Case cmbCType.Text
+            Case "Siemens 800"
+                frm8xx.Visible = True
+            Case "Siemens 840D"
+                frm840D.Visible = True
+            Case "Heidenhain TNC 426/430, iTNC530"
+                frmHHtnc.Visible = True
+                cmbHHtnc.Items.Clear()
+                For i = 1 To 9
+                    cmbHHtnc.Items.Add(CStr(i))
+                Next
+                cmbHHtnc.SelectedIndex = 0
+            Case "Heidenhain ND 2xx B"
+                frmH200.Visible = True
+            Case "Heidenhain ND 7xx"
+                frmH700.Visible = True
+                cmbH7Axis.Items.Clear()
+                cmbH7Axis.Items.Add("X")
+                cmbH7Axis.Items.Add("Y")
+                cmbH7Axis.Items.Add("Z")
+                cmbH7Axis.SelectedIndex = 0
+            Case "Beckhoff TwinCAT CNC"
+                frmBeckhoff.Visible = True
+            Case Else
+                ' Fanuc: one frame for every model, with as many axes as its parameter array
+                frmF16C.Visible = True
+                Select Case cmbCType.Text
+                    Case "Fanuc 0/00"
+                        shtAxes = UBound(F00Par) + 1
+                    Case "Fanuc 0i"
+                        shtAxes = UBound(F0iPar) + 1
+                    Case "Fanuc 10/11/12/100/110/120"
+                        shtAxes = UBound(F10Par) + 1
+                    Case "Fanuc 15"
+                        shtAxes = UBound(F15Par) + 1
+                    Case "Fanuc 16/18/160/180"
+                        shtAxes = UBound(F16Par) + 1
+                    Case Else
+                        shtAxes = UBound(F30Par) + 1
+                End Select
+                cmbFanucAx.Items.Clear()
+                For i = 1 To shtAxes
+                    cmbFanucAx.Items.Add(CStr(i))
+                Next
+                cmbFanucAx.SelectedIndex = 0
+                ' Fanuc 0/00 takes its magnification from a fixed list, the others as a number
+                cmbF00Magnification.Visible = (cmbCType.Text = "Fanuc 0/00")
+                txtMagFanuc.Visible = Not cmbF00Magnification.Visible
+                If cmbF00Magnification.SelectedIndex < 0 Then cmbF00Magnification.SelectedIndex = 0
+                chkBacklash.Visible = (cmbCType.Text = "Fanuc 0i")
+                chkInterpolation.Visible = (cmbCType.Text = "Fanuc 30/31/32/300/310/320")
+                chkBothDirection.Visible = (cmbCType.Text = "Fanuc 16/18/160/180" Or cmbCType.Text = "Fanuc 30/31/32/300/310/320")
+                chkBothDirection.Checked = False
+        End Select
+        ' Siemens 800 reads no machine parameters; old tables are read for these four types only
+        mParameters.Enabled = (cmbCType.Text <> "Siemens 800")
+        mnuFileComp.Enabled = (cmbCType.Text = "Siemens 840D" Or cmbCType.Text = "Beckhoff TwinCAT CNC" Or cmbCType.Text = "Heidenhain ND 2xx B" Or cmbCType.Text = "Heidenhain ND 7xx")
+        ' The automatic transfer speaks the Heidenhain ND protocol only
+        mnuSendAuto.Enabled = (cmbCType.Text = "Heidenhain ND 2xx B" Or cmbCType.Text = "Heidenhain ND 7xx")
+        mnuReceiveAuto.Enabled = mnuSendAuto.Enabled
+    End Sub
+
     Private Sub cmbH2Interval_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbH2Interval.SelectedIndexChanged
         If IsInitializing Then Exit Sub
         On Error GoTo cmbInterval_ErrorHandler

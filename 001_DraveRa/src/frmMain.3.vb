@@ -41,7 +41,7 @@ Partial Friend Class frmMain
 		
 		' Only the first six characters, "ND-760" or "ND-720", pick the title. Any other text
 		' keeps whatever title the dialog last had.
-		Select Case Left(cmbH7Model.Text, 6)
+		Select Case VB.Left(cmbH7Model.Text, 6)
 			Case "ND-760"
 				CMDialog1.DialogTitle = IniLanguage.GetMessage("Select old Heidenhain ND760 compensation table file")
 			Case "ND-720"
@@ -120,7 +120,7 @@ CloseErrCompFile:
 		
 		On Error GoTo CloseErrParam
 		
-		Select Case Left(cmbH7Model.Text, 6)
+		Select Case VB.Left(cmbH7Model.Text, 6)
 			Case "ND-760"
 				CMDialog1.DialogTitle = IniLanguage.GetMessage("Select Heidenhain ND760 parameter file to open")
 			Case "ND-720"

@@ -2584,6 +2584,15 @@ Partial Friend Class frmMain
 		Me.tlbMain.OcxState = CType(resources.GetObject("tlbMain.OcxState"), System.Windows.Forms.AxHost.State)
 		Me.tlbMain.Size = New System.Drawing.Size(769, 40)
 		Me.tlbMain.TabIndex = 95
+		Me.tlbMain.AddButton("OPEN_FILE", "Open", "Open measurement file")
+		Me.tlbMain.AddButton("READ_FILE", "Param", "Read machine parameters")
+		Me.tlbMain.AddButton("CALCULATE", "Calc", "Calculate compensation")
+		Me.tlbMain.AddButton("SAVE", "Save", "Save compensation")
+		Me.tlbMain.AddButton("SEND_RS", "Send", "Send file RS232")
+		Me.tlbMain.AddButton("RECEIVE_RS", "Recv", "Receive file RS232")
+		Me.tlbMain.AddButton("AUTOSEND", "ASend", "Automatic send")
+		Me.tlbMain.AddButton("AUTORECEIVE", "ARecv", "Automatic receive")
+		Me.tlbMain.AddButton("EXIT", "Exit", "Exit")
 		'
 		'frmLicense
 		'

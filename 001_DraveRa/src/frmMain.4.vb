@@ -248,4 +248,139 @@ PROC_ERR:
             Resume PROC_EXIT
     End Sub
 
+	'=========================================================
+	'Open measurement file
+	'=========================================================
+    Sub OpenMFile()
+        Dim intFileType As Short
+        Dim intPosition As Integer
+        On Error GoTo PROC_ERR
+
+        ' First the file type, then the file. Cancel in either dialog leaves everything as it was.
+        frmFileType.DefInstance.ShowDialog()
+        intFileType = frmFileType.DefInstance.fsel
+        If intFileType = -1 Then Exit Sub
+
+        CMDialog1.DialogTitle = IniLanguage.GetMessage("Select measurement file to open")
+        CMDialog1.FileName = ""
+        CMDialog1.CancelError = True
+        CMDialog1.Flags = &H1004
+        CMDialog1.Filter = frmFileType.DefInstance.lstFiletype.Text & " (*.*)|*.*"
+        CMDialog1.FilterIndex = 1
+        CMDialog1.InitDir = getIni("Measurement", "InitDir", "C:\", IniFilename)
+        CMDialog1.ShowOpen()
+
+        intPosition = CMDialog1.FileName.LastIndexOfAny("\")
+        WriteIni("Measurement", "InitDir", CMDialog1.FileName.Substring(0, intPosition + 1), IniFilename)
+
+        ' The new measurement replaces the old one, so the results of the old one go too.
+        CheckSave()
+        ClearResults()
+        ReadMFile(intFileType, CMDialog1.FileName)
+
+PROC_EXIT:
+        Exit Sub
+
+' Error 32755 is the cancel of the file dialog.
+PROC_ERR:
+        If Err.Number <> 32755 Then ShowError()
+        Resume PROC_EXIT
+    End Sub
+
+    ''' <summary>
+    ''' Reads strFileName with the reader of intFileType into iRun, iPos, fTargetValue and
+    ''' fErrorValue and shows it in the window. Returns False after a failed read, which the reader
+    ''' or this function has reported.
+    ''' </summary>
+    Function ReadMFile(ByVal intFileType As MeasureFileType, ByVal strFileName As String) As Boolean
+        Dim intRet As Short
+        Dim i As Short
+        On Error GoTo PROC_ERR
+
+        ' The readers clear the arrays first, so the old measurement is gone whatever the result.
+        gblnMeasurementRead = False
+        lstMSet.Items.Clear()
+        lblMFileName.Text = ""
+        mnuFileCalc.Enabled = False
+        mSelectmm.Enabled = True
+        mSelectInch.Enabled = True
+        mTomm.Enabled = False
+        mToInch.Enabled = False
+
+        Select Case intFileType
+            Case MeasureFileType.Vml, MeasureFileType.List
+                intRet = ReadFile1(strFileName)
+            Case MeasureFileType.HP5529
+                intRet = ReadHp5529A(strFileName)
+            Case MeasureFileType.RenishawML10
+                intRet = ReadRenishawML10(strFileName)
+            Case MeasureFileType.Optodyne
+                intRet = ReadOptodyne(strFileName)
+            Case MeasureFileType.Jena
+                intRet = ReadJena(strFileName)
+            Case MeasureFileType.HP10747A1
+                intRet = ReadHp10747A1(strFileName)
+            Case MeasureFileType.HP10747A3
+                intRet = ReadHp10747A3(strFileName)
+            Case MeasureFileType.KeysightE1733A1
+                intRet = ReadKeysightE1733A1(strFileName)
+            Case MeasureFileType.AsciiE1733A
+                intRet = ReadAsciiE1733A(strFileName)
+            Case MeasureFileType.API
+                intRet = ReadAPI(strFileName)
+            Case MeasureFileType.RenishawCarto
+                intRet = ReadRenishawCarto(strFileName)
+        End Select
+
+        If intRet <> 0 Then
+            ' These readers have shown their own message; the others fail silently.
+            Select Case intFileType
+                Case MeasureFileType.RenishawML10, MeasureFileType.Optodyne, MeasureFileType.KeysightE1733A1, MeasureFileType.API, MeasureFileType.RenishawCarto
+                Case Else
+                    ShowMsg(103)
+            End Select
+            Exit Function
+        End If
+        If UBound(iRun) < 1 Then
+            ShowMsg(104)
+            Exit Function
+        End If
+
+        ' The file has no unit, so it is taken in the unit selected now.
+        If intFileType = MeasureFileType.Vml Or intFileType = MeasureFileType.List Then
+            gblnMeasurementRead = True
+            gblnMeasurementIsInch = (calcUnit = UNIT_INCH)
+            If gblnMeasurementIsInch Then FixUnitChoice(1) Else FixUnitChoice(0)
+        End If
+
+        ' Runs are stored one after the other, so the last point belongs to the highest run.
+        maxRun = iRun(UBound(iRun))
+        CorrectRead(iRun, iPos, fTargetValue, fErrorValue, maxRun, intFileType)
+        maxRun = iRun(UBound(iRun))
+        maxPos = 0
+        For i = 1 To UBound(iPos)
+            If iPos(i) > maxPos Then maxPos = iPos(i)
+        Next i
+
+        ' One checked set per run; PrepareData takes the run number from the item text.
+        For i = 1 To maxRun
+            lstMSet.Items.Add(CStr(i), True)
+        Next i
+        lblMFileName.Text = System.IO.Path.GetFileName(strFileName)
+        lblMPoits.Text = CStr(maxPos)
+
+        UpdateHHIntervalList()
+        UpdateHNDIntervalList()
+        CheckUnit(gblnMachineIsInch, gblnMeasurementIsInch)
+        mnuFileCalc.Enabled = True
+        ReadMFile = True
+
+PROC_EXIT:
+        Exit Function
+
+PROC_ERR:
+        ShowError()
+        Resume PROC_EXIT
+    End Function
+
 End Class

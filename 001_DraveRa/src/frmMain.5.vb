@@ -254,7 +254,7 @@ Partial Friend Class frmMain
                                 ' exactly the sign-plus-padded field built below, so a file
                                 ' written here reads back the same way. Val gives 0 when no number
                                 ' is found.
-                                sngOldBklash = Val(Right(gstrNDParam(c), 11))
+                                sngOldBklash = Val(VB.Right(gstrNDParam(c), 11))
                                 ' When checked, the computed backlash is added to the value
                                 ' already in the file. Otherwise it replaces that value.
                                 If chkUseParH2.CheckState = System.Windows.Forms.CheckState.Checked Then
@@ -339,7 +339,7 @@ Partial Friend Class frmMain
                                 & Space(11 - Len(IniLanguage.GetMessage("COMP. MULTI"))) & IniLanguage.GetMessage("COMP. MULTI") & " =      2"
                                 PrintLine(iDoc, strNewLine)
                             ElseIf strOldFilename = strOldFilename2 Then
-                                sngOldBklash = Val(Right(gstrNDParam(c), 11))
+                                sngOldBklash = Val(VB.Right(gstrNDParam(c), 11))
                                 If chkUseParH7.CheckState = System.Windows.Forms.CheckState.Checked Then
                                     sngNewBklash = sngOldBklash + gsngBacklash
                                 Else

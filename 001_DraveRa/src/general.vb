@@ -38,6 +38,9 @@ Module GENERAL
     Public CancelIT, Demo, CancelAutoSend As Boolean
 
     Public Const INF As Double = 3.0E+38
+    ' Acknowledge and negative acknowledge of the ND transfer protocol
+    Public Const ACK As String = Chr(6)
+    Public Const NACK As String = Chr(21)
 
     ''' <summary>
     ''' Returns the licence text, or ends the whole process, so callers never receive an empty

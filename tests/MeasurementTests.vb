@@ -1,0 +1,140 @@
+Option Strict Off
+Option Explicit On
+Imports System.Linq
+
+' Open measurement (J3) and the Units menu (J4), through frmMain.ReadMFile, the part of OpenMFile
+' after its two dialogs.
+<TestFixture>
+Public Class MeasurementTests
+
+    ' Every file in data/meas holds the same measurement: targets 0 to 40 mm in 5 points, run 1
+    ' forward, run 2 back. Errors in mm by position.
+    Private ReadOnly E1() As Double = {0.0004, 0.0011, 0.0019, 0.0026, 0.0032}
+    Private ReadOnly E2() As Double = {0.0006, 0.0013, 0.0021, 0.0028, 0.0034}
+
+    <OneTimeSetUp>
+    Public Sub Init()
+        IniFilename = IO.Path.Combine(IO.Path.GetTempPath(), "DraveRa.MeasurementTests.ini")
+        IO.File.WriteAllText(IniFilename, "")
+    End Sub
+
+    Private Function DataFile(ByVal strName As String) As String
+        Return IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "data", "meas", strName)
+    End Function
+
+    ' The unit before the read is inch: a file that names its unit (all but VML and List) makes it mm.
+    <TestCase(CInt(MeasureFileType.Vml), "meas.vml", "inch")>
+    <TestCase(CInt(MeasureFileType.List), "meas.lst", "inch")>
+    <TestCase(CInt(MeasureFileType.HP5529), "meas_hp5529.txt", "mm")>
+    <TestCase(CInt(MeasureFileType.RenishawML10), "meas_ml10.rtl", "mm")>
+    <TestCase(CInt(MeasureFileType.Optodyne), "meas_opto.txt", "mm")>
+    <TestCase(CInt(MeasureFileType.Jena), "meas_jena.txt", "mm")>
+    <TestCase(CInt(MeasureFileType.HP10747A1), "meas_a1.dat", "mm")>
+    <TestCase(CInt(MeasureFileType.HP10747A3), "meas_a3.dat", "mm")>
+    <TestCase(CInt(MeasureFileType.KeysightE1733A1), "meas_e1733a1.txt", "mm")>
+    <TestCase(CInt(MeasureFileType.AsciiE1733A), "meas_e1733a.txt", "mm")>
+    <TestCase(CInt(MeasureFileType.API), "meas_api.txt", "mm")>
+    <TestCase(CInt(MeasureFileType.RenishawCarto), "meas_carto.txt", "mm")>
+    Public Sub ReadsFormat(ByVal intType As Integer, ByVal strFile As String, ByVal strUnit As String)
+        Dim frm As frmMain = frmMain.DefInstance
+        Dim i, shtRun, shtPos As Short
+
+        SelectMeasUnit(UNIT_INCH)
+        Assert.IsTrue(frm.ReadMFile(CType(intType, MeasureFileType), DataFile(strFile)))
+
+        Assert.AreEqual(New Object() {"1", "2"}, frm.lstMSet.CheckedItems.Cast(Of Object).ToArray())
+        Assert.AreEqual(2, frm.lstMSet.Items.Count)
+        Assert.AreEqual(strFile, frm.lblMFileName.Text)
+        Assert.AreEqual("5", frm.lblMPoits.Text)
+        Assert.AreEqual(strUnit, calcUnit)
+        Assert.AreEqual("(" & strUnit & ")", frm._lblUnitmm_0.Text)
+        Assert.AreEqual(strUnit = UNIT_INCH, gblnMeasurementIsInch)
+        Assert.IsTrue(gblnMeasurementRead)
+        Assert.IsTrue(frm.mnuFileCalc.Enabled)
+        Assert.IsFalse(frm.mSelectmm.Enabled)
+        ' Converting is offered to the other unit only.
+        Assert.AreEqual(strUnit = UNIT_MM, frm.mToInch.Enabled)
+        Assert.AreEqual(strUnit = UNIT_INCH, frm.mTomm.Enabled)
+        Assert.IsFalse(gblnForwardOnly)
+        Assert.Greater(frm.cmbHHinterval.Items.Count, 0)
+
+        ' Both runs in ascending position order, as PrepareData takes them.
+        Assert.AreEqual(10, UBound(iRun))
+        For i = 1 To 10
+            shtRun = (i - 1) \ 5 + 1
+            shtPos = (i - 1) Mod 5 + 1
+            Assert.AreEqual(shtRun, iRun(i), "run of point " & i)
+            Assert.AreEqual(shtPos, iPos(i), "position of point " & i)
+            Assert.AreEqual((shtPos - 1) * 10, fTargetValue(i), 0.00001, "target of point " & i)
+            Assert.AreEqual(If(shtRun = 1, E1, E2)(shtPos - 1), fErrorValue(i), 0.000005, "error of point " & i)
+        Next i
+    End Sub
+
+    <Test>
+    Public Sub WrongFormatEndsInReadersMessage()
+        Dim frm As frmMain = frmMain.DefInstance
+        Dim lstShown As New List(Of String)
+        Dim blnRet As Boolean = True
+
+        Assert.IsTrue(frm.ReadMFile(MeasureFileType.Jena, DataFile("meas_jena.txt")))
+
+        ' A Jena file read as Optodyne: the reader's message box is closed as soon as it shows.
+        Using tmrClose As New Timer()
+            tmrClose.Interval = 100
+            AddHandler tmrClose.Tick, Sub()
+                                          For Each frmOpen As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                              If frmOpen IsNot frm Then
+                                                  lstShown.Add(MessageText(frmOpen))
+                                                  frmOpen.Close()
+                                              End If
+                                          Next
+                                      End Sub
+            tmrClose.Start()
+            blnRet = frm.ReadMFile(MeasureFileType.Optodyne, DataFile("meas_jena.txt"))
+        End Using
+
+        Assert.IsFalse(blnRet)
+        Assert.AreEqual(1, lstShown.Count)
+        StringAssert.Contains("cannot recognize the format of the measurement file", lstShown(0))
+        ' Nothing is left loaded: no sets, no file name, nothing to calculate or convert.
+        Assert.IsFalse(gblnMeasurementRead)
+        Assert.AreEqual(0, frm.lstMSet.Items.Count)
+        Assert.AreEqual("", frm.lblMFileName.Text)
+        Assert.IsFalse(frm.mnuFileCalc.Enabled)
+        Assert.IsFalse(frm.mTomm.Enabled)
+        Assert.IsFalse(frm.mToInch.Enabled)
+    End Sub
+
+    ' The text of a message box form: Mono keeps it in a private field of the form.
+    Private Function MessageText(ByVal frmBox As Form) As String
+        Dim fld As Reflection.FieldInfo
+        For Each fld In frmBox.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            If fld.FieldType Is GetType(String) AndAlso CStr(fld.GetValue(frmBox)) <> frmBox.Text Then Return CStr(fld.GetValue(frmBox))
+        Next
+        Return frmBox.Text
+    End Function
+
+    <Test>
+    Public Sub ConvertsLoadedMeasurement()
+        Dim frm As frmMain = frmMain.DefInstance
+
+        Assert.IsTrue(frm.ReadMFile(MeasureFileType.API, DataFile("meas_api.txt")))
+
+        frm.mToInch_Click(frm.mToInch, EventArgs.Empty)
+        Assert.AreEqual(40 / 25.4, fTargetValue(5), 0.00001)
+        Assert.AreEqual(0.0032 / 25.4, fErrorValue(5), 0.0000001)
+        Assert.IsTrue(gblnMeasurementIsInch)
+        Assert.AreEqual("(inch)", frm._lblUnitmm_0.Text)
+        Assert.AreEqual("inch", getIni("Settings", "Unit", "", IniFilename))
+        Assert.IsTrue(frm.mTomm.Enabled)
+        Assert.IsFalse(frm.mToInch.Enabled)
+
+        frm.mTomm_Click(frm.mTomm, EventArgs.Empty)
+        Assert.AreEqual(40, fTargetValue(5), 0.00001)
+        Assert.AreEqual("(mm)", frm._lblUnitmm_0.Text)
+        Assert.AreEqual("mm", getIni("Settings", "Unit", "", IniFilename))
+        Assert.IsFalse(frm.mTomm.Enabled)
+        Assert.IsTrue(frm.mToInch.Enabled)
+    End Sub
+
+End Class
