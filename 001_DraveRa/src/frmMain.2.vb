@@ -192,7 +192,8 @@ Partial Friend Class frmMain
                 ' Read the comp information from the files
             End If
 
-            CMAPath = GetPath(TNC.Filename)
+            ' The tables lie beside the configuration file; TNC.Filename holds its name only.
+            CMAPath = GetPath(CMDialog1.FileName)
             AllMessage = ""
             Dim Table As Short
             Dim Fileix As Short
@@ -308,6 +309,56 @@ Partial Friend Class frmMain
 			txtHHcompfile.Text = LCase(GetFilenameBody(CreateNewHHfilename(Select_Renamed, TNC.CompExtension)) & ".com")
 		End If
 		
+	End Sub
+	
+	''' <summary>
+	''' Shows the file name of the table chosen in cmbHHtnc. A table read from the configuration
+	''' also brings its datum and, when the list offers it, its interval.
+	''' </summary>
+	Private Sub cmbHHtnc_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbHHtnc.SelectedIndexChanged
+		Dim Table As Short
+		Dim i As Short
+		If IsInitializing Then Exit Sub
+		On Error GoTo cmbHHtnc_ErrorHandler
+		CheckSave()
+		If cmbHHtnc.SelectedIndex < 0 Then Exit Sub
+		
+		ShowHHfilename()
+		Table = Val(cmbHHtnc.Text)
+		If TNCtable(Table).Count > 0 Then
+			txtHHdatum.Text = VB6.Format(TNCtable(Table).Datum, Bfmt)
+			For i = 0 To cmbHHinterval.Items.Count - 1
+				If VB6.GetItemData(cmbHHinterval, i) = TNCtable(Table).Dist Then
+					cmbHHinterval.SelectedIndex = i
+					Exit For
+				End If
+			Next i
+		End If
+		
+cmbHHtnc_ExitHere: 
+		Exit Sub
+cmbHHtnc_ErrorHandler: 
+		ShowError()
+		Resume cmbHHtnc_ExitHere
+	End Sub
+	
+	Private Sub cmbHHinterval_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbHHinterval.SelectedIndexChanged
+		If IsInitializing Then Exit Sub
+		On Error GoTo cmbInterval_ErrorHandler
+		
+		CheckSave()
+		
+cmbInterval_ExitHere: 
+		Exit Sub
+cmbInterval_ErrorHandler: 
+		ShowError()
+		Resume cmbInterval_ExitHere
+	End Sub
+	
+	Private Sub chkUseParHH_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkUseParHH.CheckStateChanged
+		If IsInitializing Then Exit Sub
+		' Adding to the existing table or replacing it gives another result.
+		CheckSave()
 	End Sub
 	
 	Sub UpdateHHIntervalList()
@@ -459,7 +510,8 @@ UpdateHNDIntervalListExit:
 		
 UpdateHNDIntervalListError: 
 		' The cursor is reset here because an error can leave the wait cursor set by the caller.
-		ShowError()
+		' Error 9: no measurement is read yet, so there is no range to list.
+		If Err.Number <> 9 Then ShowError()
 		Me.Cursor = System.Windows.Forms.Cursors.Default
         Resume UpdateHNDIntervalListExit
 	End Sub
@@ -469,6 +521,88 @@ UpdateHNDIntervalListError:
         On Error Resume Next
         Dim OrgState As Short
         If chkUseParFanuc.CheckState Then cmbFanucAx_SelectedIndexChanged(cmbFanucAx, New System.EventArgs())
+    End Sub
+
+    ''' <summary>
+    ''' Fills the Fanuc frame with the parameters read for the chosen axis. Until a parameter file
+    ''' is read the fields keep their values. The detection unit is shown in machine increments,
+    ''' as the engines multiply it by the increment.
+    ''' </summary>
+    Private Sub cmbFanucAx_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbFanucAx.SelectedIndexChanged
+        Dim i As Short
+        Dim sngMUnit As Single
+        Dim sngDMUnit As Single
+        Dim sngInterval As Single
+        Dim shtMagnifier As Short
+        Dim shtStart As Short
+
+        If IsInitializing Then Exit Sub
+        On Error GoTo cmbFanucAx_ErrorHandler
+        CheckSave()
+        If Not gblnMachineParameterRead Or cmbFanucAx.SelectedIndex < 0 Then Exit Sub
+
+        ' The list holds the axis numbers 1, 2, ... and the parameter arrays start at axis 1
+        i = cmbFanucAx.SelectedIndex
+        Select Case cmbCType.Text
+            Case "Fanuc 0/00"
+                sngMUnit = F00Par(i).sngMUnit
+                sngDMUnit = F00Par(i).sngDMUnit
+                sngInterval = F00Par(i).sngInterval
+                cmbF00Magnification.Text = CStr(F00Par(i).shtMagnifier)
+            Case "Fanuc 0i"
+                sngMUnit = F0iPar(i).sngMUnit
+                sngDMUnit = F0iPar(i).sngDMUnit
+                sngInterval = F0iPar(i).sngInterval
+                shtMagnifier = F0iPar(i).shtMagnifier
+                shtStart = F0iPar(i).shtStartPointNr
+            Case "Fanuc 10/11/12/100/110/120"
+                sngMUnit = F10Par(i).sngMUnit
+                sngDMUnit = F10Par(i).sngDMUnit
+                sngInterval = F10Par(i).sngInterval
+                shtMagnifier = F10Par(i).shtMagnifier
+                shtStart = F10Par(i).shtStartPointNr
+            Case "Fanuc 15"
+                sngMUnit = F15Par(i).sngMUnit
+                sngDMUnit = F15Par(i).sngDMUnit
+                sngInterval = F15Par(i).sngInterval
+                shtMagnifier = F15Par(i).shtMagnifier
+                shtStart = F15Par(i).shtStartPointNr
+            Case "Fanuc 16/18/160/180"
+                sngMUnit = F16Par(i).sngMUnit
+                sngDMUnit = F16Par(i).sngDMUnit
+                sngInterval = F16Par(i).sngInterval
+                shtMagnifier = F16Par(i).shtMagnifier
+                shtStart = F16Par(i).shtStartPointNr
+                chkBothDirection.Checked = F16Par(i).blnBidirection
+                If F16Par(i).blnBidirection Then txtOffsetFanucNegative.Text = CStr(F16Par(i).shtStartPointNrNegative)
+                If F16Par(i).blnRefDirPositive Then cmbRefDir.SelectedIndex = 0 Else cmbRefDir.SelectedIndex = 1
+            Case "Fanuc 30/31/32/300/310/320"
+                sngMUnit = F30Par(i).sngMUnit
+                sngDMUnit = F30Par(i).sngDMUnit
+                sngInterval = F30Par(i).sngInterval
+                shtMagnifier = F30Par(i).shtMagnifier
+                shtStart = F30Par(i).shtStartPointNr
+                chkBothDirection.Checked = F30Par(i).blnBidirection
+                chkInterpolation.Checked = F30Par(i).blnInterpolation
+                If F30Par(i).blnBidirection Then txtOffsetFanucNegative.Text = CStr(F30Par(i).shtStartPointNrNegative)
+                If F30Par(i).blnRefDirPositive Then cmbRefDir.SelectedIndex = 0 Else cmbRefDir.SelectedIndex = 1
+            Case Else
+                Exit Sub
+        End Select
+        ' Fanuc 0/00 has a fixed parameter area per axis and its magnification in the list above
+        If cmbCType.Text <> "Fanuc 0/00" Then
+            txtOffSetFanuc.Text = CStr(shtStart)
+            txtMagFanuc.Text = CStr(shtMagnifier)
+        End If
+        txtIntervalFanuc.Text = VB6.Format(sngInterval, "0.0#######")
+        txtUnitFanuc.Text = VB6.Format(sngMUnit, "0.0#######")
+        txtDUnitFanuc.Text = VB6.Format(sngDMUnit / sngMUnit, "0.0#######")
+
+cmbFanucAx_ExitHere:
+        Exit Sub
+cmbFanucAx_ErrorHandler:
+        ShowError()
+        Resume cmbFanucAx_ExitHere
     End Sub
 
 
@@ -497,7 +631,7 @@ UpdateHNDIntervalListError:
         ClearH7CompFile()
         ClearH7ParamFile()
         ClearH2CompFile()
-        ClearH7ParamFile()
+        ClearH2ParamFile()
         chkUseParFanuc.Enabled = False
         chkUseParFanuc.CheckState = System.Windows.Forms.CheckState.Unchecked
         EnableDisableControls()
@@ -630,6 +764,59 @@ cmbH7Axis_ErrorHandler:
 
     End Sub
 
+    ''' <summary>
+    ''' "08" models hold 200 points and take the interval as a value, "07" models 64 points with
+    ''' the interval from the list. Files read for the previous model no longer apply.
+    ''' </summary>
+    Private Sub cmbH2Model_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbH2Model.SelectedIndexChanged
+        If IsInitializing Then Exit Sub
+        On Error GoTo cmbH2Model_ErrorHandler
+
+        If Mid(cmbH2Model.Text, 15, 2) = "08" Then lblPoints200.Text = "(200" Else lblPoints200.Text = "(64"
+        txtH2Interval.Visible = (Mid(cmbH2Model.Text, 15, 2) = "08")
+        cmbH2Interval.Visible = Not txtH2Interval.Visible
+        CheckSave()
+        ClearH2ParamFile()
+        ClearH2CompFile()
+        If gblnMachineParameterRead Then
+            If mSelectmm.Checked Then mTomm.Enabled = False Else mTomm.Enabled = True
+            If mSelectInch.Checked Then mToInch.Enabled = False Else mToInch.Enabled = True
+        End If
+        gblnMachineParameterRead = False
+
+cmbH2Model_ExitHere:
+        Exit Sub
+cmbH2Model_ErrorHandler:
+        ShowError()
+        Resume cmbH2Model_ExitHere
+    End Sub
+
+    ''' <summary>
+    ''' As cmbH2Model: "08" models hold 200 points with a typed interval, "07" models 64.
+    ''' </summary>
+    Private Sub cmbH7Model_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbH7Model.SelectedIndexChanged
+        If IsInitializing Then Exit Sub
+        On Error GoTo cmbH7Model_ErrorHandler
+
+        If Mid(cmbH7Model.Text, 13, 2) = "08" Then lblPoints700.Text = "(200" Else lblPoints700.Text = "(64"
+        txtH7Interval.Visible = (Mid(cmbH7Model.Text, 13, 2) = "08")
+        cmbH7Interval.Visible = Not txtH7Interval.Visible
+        CheckSave()
+        ClearH7ParamFile()
+        ClearH7CompFile()
+        If gblnMachineParameterRead Then
+            If mSelectmm.Checked Then mTomm.Enabled = False Else mTomm.Enabled = True
+            If mSelectInch.Checked Then mToInch.Enabled = False Else mToInch.Enabled = True
+        End If
+        gblnMachineParameterRead = False
+
+cmbH7Model_ExitHere:
+        Exit Sub
+cmbH7Model_ErrorHandler:
+        ShowError()
+        Resume cmbH7Model_ExitHere
+    End Sub
+
     Private Sub cmbH7Interval_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbH7Interval.SelectedIndexChanged
         If IsInitializing Then Exit Sub
         On Error GoTo cmbInterval_ErrorHandler
@@ -703,9 +890,8 @@ cmbInterval_ErrorHandler:
 cmdH2CompFile_ExitHere:
         Exit Sub
 cmdH2CompFile_ErrorHandler:
-        ' A cancelled dialog clears the H2 table instead of reporting an error.
+        ' A cancelled dialog leaves the H2 table as it was and reports no error.
         If Err.Number = 32755 Then
-            ClearH2Table()
             Resume cmdH2CompFile_ExitHere
         Else
             ShowError()

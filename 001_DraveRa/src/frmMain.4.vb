@@ -364,7 +364,8 @@ PROC_ERR:
 
         ' One checked set per run; PrepareData takes the run number from the item text.
         For i = 1 To maxRun
-            lstMSet.Items.Add(CStr(i), True)
+            lstMSet.Items.Add(CStr(i))
+            lstMSet.SetItemChecked(i - 1, True)
         Next i
         lblMFileName.Text = System.IO.Path.GetFileName(strFileName)
         lblMPoits.Text = CStr(maxPos)

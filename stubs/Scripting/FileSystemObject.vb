@@ -22,7 +22,8 @@ Namespace Scripting
         ''' <summary>The mount point of the filesystem that holds path (the longest one it starts with).</summary>
         Public Function GetDriveName(ByVal path As String) As String
             Dim fullPath As String = System.IO.Path.GetFullPath(path)
-            Dim best As String = ""
+            ' The root is always a mount point; DriveInfo gives the other mounted filesystems.
+            Dim best As String = System.IO.Path.GetPathRoot(fullPath)
             Dim mountPoint As String
             For Each d As DriveInfo In DriveInfo.GetDrives()
                 mountPoint = d.Name

@@ -103,7 +103,7 @@ int GetPrivateProfileStringW(char *app, char *key, char *def, char *buf, int siz
     return r;
 }
 
-/* Sets Key in [App] (adding the section or key if missing); a NULL value removes the key. */
+/* Sets Key in [App], adding the section or the key if missing. */
 int WritePrivateProfileStringW(char *app, char *key, char *value, char *file)
 {
     size_t n = 0, a, b, il = 0;
@@ -112,26 +112,21 @@ int WritePrivateProfileStringW(char *app, char *key, char *value, char *file)
     const char *eol;
     int ok = 0;
     FILE *f;
-    if (!app || !key || !file) return 0;
+    if (!app || !key || !value || !file) return 0;
     if (!(d = load(file, &n))) d = calloc(1, 1);
     eol = memchr(d, '\r', n) ? "\r\n" : "\n";
     find(d, n, app, key, &h);
-    if (value) {
-        ins = malloc(strlen(app) + strlen(key) + strlen(value) + 16);
-        a = b = h.key_beg >= 0 ? (size_t)h.key_beg : h.sec_end >= 0 ? (size_t)h.sec_end : n;
-        if (a && d[a - 1] != '\n') il += sprintf(ins, "%s", eol);
-        if (h.sec_end < 0) il += sprintf(ins + il, "[%s]%s", app, eol);
-        il += sprintf(ins + il, "%s=%s%s", key, value, eol);
-        if (h.key_beg >= 0) b = h.key_end;
-    } else {
-        a = h.key_beg >= 0 ? (size_t)h.key_beg : n;
-        b = h.key_beg >= 0 ? (size_t)h.key_end : n;
-    }
+    ins = malloc(strlen(app) + strlen(key) + strlen(value) + 16);
+    a = b = h.key_beg >= 0 ? (size_t)h.key_beg : h.sec_end >= 0 ? (size_t)h.sec_end : n;
+    if (a && d[a - 1] != '\n') il += sprintf(ins, "%s", eol);
+    if (h.sec_end < 0) il += sprintf(ins + il, "[%s]%s", app, eol);
+    il += sprintf(ins + il, "%s=%s%s", key, value, eol);
+    if (h.key_beg >= 0) b = h.key_end;
     unix_path(path, sizeof path, file);
-    if ((ins || a < b) && (f = fopen(path, "wb"))) {
+    if ((f = fopen(path, "wb"))) {
         ok = fwrite(d, 1, a, f) == a && fwrite(ins, 1, il, f) == il && fwrite(d + b, 1, n - b, f) == n - b;
         ok = fclose(f) == 0 && ok;
-    } else if (!ins && a == b) ok = 1;
+    }
     free(d); free(ins);
     vb_done(app); vb_done(key); vb_done(value); vb_done(file);
     return ok;

@@ -12,7 +12,7 @@
 #include <string.h>
 
 /* Length of a valid UTF-8 sequence at s (at most n bytes), 0 if the bytes are not one. */
-static int utf8_len(const unsigned char *s, size_t n)
+static inline int utf8_len(const unsigned char *s, size_t n)
 {
     int k = s[0] < 0x80 ? 1 : s[0] < 0xC2 ? 0 : s[0] < 0xE0 ? 2 : s[0] < 0xF0 ? 3 : s[0] < 0xF5 ? 4 : 0;
     if (k == 0 || (size_t)k > n) return 0;
@@ -24,7 +24,7 @@ static int utf8_len(const unsigned char *s, size_t n)
 
 /* Copies text s (n bytes of UTF-8; a byte that is no valid UTF-8 is taken as Latin-1) into the
    VB buffer buf of cap bytes, NUL-terminated, cut at a character. Returns the characters copied. */
-static int vb_put(char *buf, int cap, const char *s, size_t n)
+static inline int vb_put(char *buf, int cap, const char *s, size_t n)
 {
     int o = 0, chars = 0;
     for (size_t i = 0; i < n;) {
@@ -42,7 +42,7 @@ static int vb_put(char *buf, int cap, const char *s, size_t n)
 
 /* Makes an input string safe to be copied back: each non-ASCII character becomes '?' ("??" for
    one outside the BMP, which is two UTF-16 units). */
-static void vb_done(char *s)
+static inline void vb_done(char *s)
 {
     char *d = s;
     if (!s) return;
@@ -57,7 +57,7 @@ static void vb_done(char *s)
 }
 
 /* Copies a Windows path, "\" becoming "/". */
-static void unix_path(char *dst, size_t cap, const char *src)
+static inline void unix_path(char *dst, size_t cap, const char *src)
 {
     size_t i = 0;
     for (; src[i] && i + 1 < cap; i++) dst[i] = src[i] == '\\' ? '/' : src[i];
