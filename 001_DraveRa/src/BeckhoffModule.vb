@@ -212,7 +212,7 @@ Module BeckhoffModule
                 ' target reaches the first measured target plus one modulo length. Copying starts
                 ' at entry 1, since for a table spanning exactly one period entry 0 coincides with
                 ' the previous last point.
-                While Not CalcModule.String2Double(CStr(alOldTarget.Item(alOldTarget.Count - 1) < CType(sngArrTarget(1) + sngModuloLength, Double))) = 0
+                While CalcModule.String2Double(alOldTarget.Item(alOldTarget.Count - 1)) < CType(sngArrTarget(1) + sngModuloLength, Double)
                     Dim j As Short
                     For j = 1 To alTargetList.Count - 1
                         alOldTarget.Add(alTargetList.Item(j) + m * sngModuloLength)
@@ -247,7 +247,7 @@ Module BeckhoffModule
             ' sngArrTarget(1), so a previous point exists.
             For counter = 1 To shtMaxIndex
                 'inner loop for the possibility of repeated positions 
-                For lngCounter = 0 To alOldTarget.Count
+                For lngCounter = 0 To alOldTarget.Count - 1
                     sngTmp = CalcModule.String2Double(alOldTarget.Item(lngCounter))
                     If sngTmp = sngArrTarget(counter) Then
                         sngIncValue(counter) = CalcModule.String2Double(alOldCompensation.Item(lngCounter))
@@ -457,7 +457,8 @@ Module BeckhoffModule
                     BeckhoffOldCompensation.sngTarget(intCounter) = BeckhoffOldCompensation.sngTarget(intCounter - 1) + sngStep
                 Next
             End If
-            blnCorrect = True
+            ' A file without kw.ssfk.kw_nr_max holds no table: it is no Beckhoff compensation file.
+            blnCorrect = (BeckhoffOldCompensation.sngTarget.Length > 1)
         Catch ex As Exception
             MsgBox(ex.ToString(), MsgBoxStyle.Critical, "Error")
             blnCorrect = False

@@ -600,4 +600,267 @@ err_:
         Resume exit_
     End Function
 
+    ' This routine is used to generate the H2xx B compensation table
+    Function compParH2xx() As Boolean
+        ' Same as compParH7xx and compParH7xxNew for the one axis of an ND 2xx B: "08" models take
+        ' up to 200 points at the interval typed in txtH2Interval and list each position, "07"
+        ' models 64 points at the power-of-two interval of cmbH2Interval. The layout is the one
+        ' ReadH2CompFile and ReadH2CompFileNew read: model and unit, spacing, datum, then one row
+        ' per point.
+        Dim H2Par As H2TableType
+        Dim blnNew As Boolean
+        Dim shtMax As Short
+        Dim fE2(0 To 199) As Double 'temp error
+        Dim PtDist As Short
+        Dim H2Interval As Double
+        Dim Interval2 As Double
+        Dim OffSet, H2Datum As Double
+        Dim S1 As String
+        Dim index As Short
+        Dim i As Integer
+        Dim FMax As Double
+        Dim fE4(0 To 199) As Double
+        Dim fM2() As Double
+        Dim fE3() As Double
+
+        On Error GoTo err_
+
+        H2Par.Initialize()
+        ' Characters 15-16 of the model text are the "07"/"08" in "ND-2x1 B (xxx-08 ...)"
+        blnNew = (Mid(frmMain.DefInstance.cmbH2Model.Text, 15, 2) = "08")
+        If blnNew Then shtMax = 200 Else shtMax = 64
+
+        FMax = String2Double(frmMain.DefInstance.txtRefPointValue.Text)
+
+        'Get interval of output compensation
+        If blnNew Then
+            H2Interval = String2Double(frmMain.DefInstance.txtH2Interval.Text)
+        Else
+            PtDist = CShort(VB6.GetItemData(frmMain.DefInstance.cmbH2Interval, frmMain.DefInstance.cmbH2Interval.SelectedIndex))
+            H2Interval = (2 ^ PtDist) / 1000
+            If calcUnit = UNIT_INCH Then H2Interval = H2Interval / 25.4
+        End If
+
+        'Get datum point for calculation
+        If frmMain.DefInstance.txtH2Datum.Text <> "" Then
+            H2Datum = String2Double(frmMain.DefInstance.txtH2Datum.Text)
+        Else
+            H2Datum = 0
+        End If
+
+        'generate equal-spacing machine points and errors
+        'from the datum shifted by the reference point value
+        index = 0
+        OffSet = H2Datum + FMax
+        Do
+            For i = 1 To UBound(fM1)
+                If fM1(i) >= OffSet Then
+                    If i > 1 Then
+                        fE2(index) = ((OffSet - fM1(i - 1)) / (fM1(i) - fM1(i - 1))) * (fE1(i) - fE1(i - 1)) + fE1(i - 1)
+                    Else
+                        fE2(index) = fE1(i)
+                    End If
+                    index = index + 1
+                    Exit For
+                End If
+            Next i
+
+            OffSet = OffSet + H2Interval
+
+        Loop Until OffSet >= fM1(UBound(fM1)) Or index >= shtMax
+        If index < shtMax Then
+            fE2(index) = fE1(UBound(fM1))
+            index = index + 1
+        End If
+
+        ' Save data to output record
+        H2Par.Count = index
+        H2Par.Dist = PtDist
+        H2Par.interval = H2Interval
+        H2Par.Datum = H2Datum
+
+        ' Find zero reference value
+        For i = H2Par.Count - 1 To 0 Step -1
+            ' Runs downward so fE2(0) is cleared last; see the same step in compParH7xx.
+            fE2(i) = fE2(i) - fE2(0)
+        Next i
+
+        'Check if there is old H2xx compensation table used in calculation
+        If frmMain.DefInstance.chkUseParH2.Checked Then
+            'If yes, change the old table to the new equal-spacing
+            'machine points, then do the addition
+            ReDim fM2(H2Table.Count - 1)
+            ReDim fE3(H2Table.Count - 1)
+
+            ' The old interval: a power of two in "07" files, the value itself in "08" files
+            If blnNew Then
+                Interval2 = H2Table.interval
+            Else
+                Interval2 = (2 ^ (H2Table.Dist)) / 1000
+            End If
+
+            fE3(0) = H2Table.Datum
+
+            If calcUnit = UNIT_INCH Then
+                Interval2 = Interval2 / 25.4
+                fE3(0) = fE3(0) / 25.4
+            End If
+
+            ' define the 1st element
+            fM2(0) = 0
+
+            ' converting
+            For i = 1 To H2Table.Count - 1
+                fM2(i) = H2Table.Point(i)
+                If calcUnit = UNIT_INCH Then
+                    fM2(i) = fM2(i) / 25.4
+                End If
+                fE3(i) = fE3(i - 1) + Interval2
+            Next i
+
+            'New equal-spacing table for the old H2xx table
+            index = 0
+            OffSet = H2Datum
+
+            Do
+                For i = 0 To H2Table.Count - 1
+                    If fE3(i) >= OffSet Then
+                        If i > 0 Then
+                            fE4(index) = ((OffSet - fE3(i - 1)) / (fE3(i) - fE3(i - 1))) * (fM2(i) - fM2(i - 1)) + fM2(i - 1)
+                        Else
+                            fE4(index) = fM2(0)
+                        End If
+                        index = index + 1
+                        Exit For
+                    End If
+                Next i
+
+                OffSet = OffSet + H2Interval
+
+            Loop Until OffSet > fE3(H2Table.Count - 1) Or index >= shtMax
+            If index < shtMax Then
+                fE4(index) = fM2(H2Table.Count - 1)
+                index = index + 1
+            End If
+
+            Do While index < H2Par.Count
+                fE4(index) = fE4(index - 1)
+                index = index + 1
+            Loop
+            'Add equal-spacing points
+            For i = 0 To H2Par.Count - 1
+                H2Par.Point(i) = fE4(i) + fE2(i)
+            Next i
+
+            ' Calculate zero point value
+            For i = H2Par.Count - 1 To 0 Step -1
+                H2Par.Point(i) = H2Par.Point(i) - H2Par.Point(0)
+            Next i
+        Else
+            ' No ND-2xx calculation
+            For i = 0 To H2Par.Count - 1
+                H2Par.Point(i) = fE2(i)
+            Next i
+        End If ' end of IF chkUseParH2 = 1 THEN ..
+
+        ' Write output parameter table in frmMain
+        With frmMain.DefInstance.txtComp
+
+            .Text = "*" & vbCrLf
+
+            ' Write ND-2xx B instrument model, the unit in columns 15-16
+            .Text = .Text & Left(frmMain.DefInstance.cmbH2Model.Text, 8) & Space(6)
+
+            'Write reference unit
+            If calcUnit = UNIT_INCH Then
+                .Text = .Text & "IN" & Space(2) & vbCrLf
+            Else
+                .Text = .Text & "MM" & Space(2) & vbCrLf
+            End If
+
+            'Write point distance: the interval in columns 20-29, or the exponent in 21-22
+            S1 = IniLanguage.GetMessage("SPACING")
+            .Text = .Text & S1 & Space(14 - Len(S1)) & "="
+            If blnNew Then
+                S1 = Replace(VB6.Format(H2Interval, Bfmt & "0"), ",", ".")
+                .Text = .Text & "   +" & Space(10 - Len(S1)) & S1 & vbCrLf
+            Else
+                S1 = CStr(PtDist)
+                .Text = .Text & Space(7 - Len(S1)) & S1 & vbCrLf
+            End If
+
+            'Write datum
+            S1 = IniLanguage.GetMessage("DATUM")
+            .Text = .Text & S1 & Space(14 - Len(S1)) & "="
+            If H2Datum >= 0 Then
+                .Text = .Text & Space(3) & "+"
+            Else
+                .Text = .Text & Space(3) & "-"
+            End If
+            S1 = VB6.Format(Math.Abs(H2Datum), Bfmt & "0")
+            S1 = Replace(S1, ",", ".")
+            .Text = .Text & Space(10 - Len(S1)) & S1 & vbCrLf
+
+            'Write all comp table parameters, in "08" tables after their position
+            OffSet = H2Datum
+            For i = 0 To shtMax - 1
+                S1 = IniLanguage.GetMessage("COMP") & "." & Space(1) & IniLanguage.GetMessage("NR.") & Space(1)
+                If blnNew Then
+                    S1 = S1 & VB6.Format(i, "000")
+                Else
+                    S1 = S1 & VB6.Format(i, "00")
+                End If
+                .Text = .Text & S1 & Space(14 - Len(S1)) & "=" & Space(3)
+                If blnNew Then
+                    If OffSet >= 0 Then
+                        .Text = .Text & "+"
+                    Else
+                        .Text = .Text & "-"
+                    End If
+                    S1 = Replace(VB6.Format(Math.Abs(OffSet), Bfmt & "0"), ",", ".")
+                    .Text = .Text & Space(10 - Len(S1)) & S1 & " =   "
+                End If
+                If i < H2Par.Count Then
+                    'Write existing compensation table
+                    If H2Par.Point(i) >= 0 Then
+                        .Text = .Text & "+"
+                    Else
+                        .Text = .Text & "-"
+                    End If
+                    S1 = VB6.Format(Math.Abs(H2Par.Point(i)), Bfmt & "0")
+                    S1 = Replace(S1, ",", ".")
+                    .Text = .Text & Space(10 - Len(S1)) & S1 & vbCrLf
+                Else
+                    'No more compensation table - list it with ZEROs
+                    .Text = .Text & Space(1) & "----------" & vbCrLf
+                End If
+                OffSet = OffSet + H2Interval
+            Next i
+
+            .Text = .Text & "*" & vbCrLf
+
+        End With ' txtComp
+
+        'Write result statistics of the whole calculation
+        frmMain.DefInstance.lblMPoits.Text = CStr(UBound(fM1))
+        frmMain.DefInstance.lblMaxError.Text = VB6.Format(maxError, Sfmt)
+        frmMain.DefInstance.lblMinError.Text = VB6.Format(minError, Sfmt)
+        frmMain.DefInstance.lblCompInt.Text = VB6.Format(H2Interval, Bfmt & "0")
+        frmMain.DefInstance.lblCompPointCnt.Text = CStr(H2Par.Count)
+        frmMain.DefInstance.lblParamsCnt.Text = CStr(H2Par.Count)
+
+        frmMain.DefInstance.lblItem(10).Enabled = False ' lblMoveRange
+        frmMain.DefInstance.lblItem(13).Enabled = True 'lblParamsCnt
+        frmMain.DefInstance.lblMaxChange.Enabled = False
+        frmMain.DefInstance.lblParamsCnt.Enabled = True
+
+
+        compParH2xx = True
+exit_:
+        Exit Function
+err_:
+        ShowError()
+        Resume exit_
+    End Function
+
 End Module

@@ -170,10 +170,14 @@ Partial Module CalcModule
 				F15Parameters(i).sngMUnit = F15Parameters(i).sngMUnit / 10
 			End If
 
-			' A positive N1820 value makes sngDMUnit equal to sngMUnit. Otherwise sngDMUnit keeps
-			' the zero from the clear.
+			' As for Fanuc 10: N1816 bit 7 set multiplies sngMUnit by the N1820 value, clear divides
+			' it by half the value. Without N1820 sngDMUnit keeps the zero from the clear.
 			If intDMU(i) > 0 Then
-				F15Parameters(i).sngDMUnit = F15Parameters(i).sngMUnit
+				If MagMEM(i) = "1" Then
+					F15Parameters(i).sngDMUnit = F15Parameters(i).sngMUnit * intDMU(i)
+				ElseIf MagMEM(i) = "0" Then
+					F15Parameters(i).sngDMUnit = F15Parameters(i).sngMUnit / (intDMU(i) * 0.5)
+				End If
 			End If
 
 			' The interval is scaled after the whole file is read, so the N5424 line may come
@@ -542,7 +546,7 @@ ErrHandler:
 		Dim StrTool As String
 		Dim i As Integer
 		Do
-			i = StrLine.IndexOf("N1")
+			i = StrLine.IndexOf("N")
 			If i <> -1 Then
 				' Four characters follow the leading "N". Example: "N1005" is stored at index 5.
 				intNr = Convert.ToInt32(StrLine.Substring(1, 4), CultureInfo.InvariantCulture)
@@ -553,17 +557,17 @@ ErrHandler:
 					blnFound = True
 				ElseIf intNr >= 2001 And intNr <= 2128 Then
 					StrTool = ReadFanucParameter(StrLine, 0)
-					intNr = intNr - 1000 + 128
+					intNr = intNr - 2000 + 128
 					F00Compensation(intNr) = Convert.ToInt16(StrTool, CultureInfo.InvariantCulture)
 					blnFound = True
 				ElseIf intNr >= 3001 And intNr <= 3128 Then
 					StrTool = ReadFanucParameter(StrLine, 0)
-					intNr = intNr - 1000 + 256
+					intNr = intNr - 3000 + 256
 					F00Compensation(intNr) = Convert.ToInt16(StrTool, CultureInfo.InvariantCulture)
 					blnFound = True
 				ElseIf intNr >= 4001 And intNr <= 4128 Then
 					StrTool = ReadFanucParameter(StrLine, 0)
-					intNr = intNr - 1000 + 384
+					intNr = intNr - 4000 + 384
 					F00Compensation(intNr) = Convert.ToInt16(StrTool, CultureInfo.InvariantCulture)
 					blnFound = True
 				End If

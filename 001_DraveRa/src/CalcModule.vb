@@ -142,8 +142,8 @@ Partial Module CalcModule
 		Dim vValue, vIndex As Short
 		Dim Siemens_vValue As Short
 
-		Header = GENERAL.getIni(SIEMENS800, "Header", "", IniFilename)
-		Footer = GENERAL.getIni(SIEMENS800, "Footer", "", IniFilename)
+		Header = GENERAL.getIni(SIEMENS800, "Header", "error", IniFilename)
+		Footer = GENERAL.getIni(SIEMENS800, "Footer", "error", IniFilename)
 
 		' "error" is what getIni gives when the entry is missing, so these defaults apply instead.
 		If Header = "error" Then Header = "%TEA1"

@@ -703,8 +703,9 @@ Module F16
                     Next n
                 ElseIf obj = 3624 Then
                     alF16ParameterFile.Item(i) = GetParamString(obj, shtPosition)
+                    ' In MUnit counts, as ReadParameterFileF16 reads the interval back.
                     For o = 0 To F16Parameters.Length - 1
-                        alF16ParameterFile.Item(i) = alF16ParameterFile.Item(i) & "A" & (o + 1) & " P " & F16Parameters(o).sngInterval.ToString("##0.00")
+                        alF16ParameterFile.Item(i) = alF16ParameterFile.Item(i) & "A" & (o + 1) & " P " & If(F16Parameters(o).sngMUnit = 0, 0, System.Convert.ToInt32(F16Parameters(o).sngInterval / F16Parameters(o).sngMUnit))
                     Next o
                 ElseIf obj = 3626 Then
                     alF16ParameterFile.Item(i) = GetParamString(obj, shtPosition)
@@ -1148,6 +1149,8 @@ Module F16
             Do
                 shtValuePosition = s.IndexOf("N1")
                 shtValue = s.IndexOf("N2")
+                ' The tables of a bidirectional axis are numbered from 20000.
+                If shtValuePosition = -1 Then shtValuePosition = shtValue
 
                 If shtValuePosition <> -1 Then
                     ' The five digits after the N give the parameter number; its distance from the

@@ -52,6 +52,8 @@ Module Siemens840
         ReDim sngArrCompErrorPlus(0)
 
         CompPar840D(sngInterval, sngArrTarget, sngArrError, strAxisName, shtRefPointIndex, sngArrCompErrorPlus, blnAccumulative, S840DOldCompensation, blnModulo, sngModuloLength)
+        ' Too many or too few points: CompPar840D has said so and there is nothing to write
+        If sngArrCompErrorPlus.Length = 1 Then Exit Sub
         'Generate text for compensation
         strCompText = GenerateCompText(sngArrTarget, sngInterval, sngArrCompErrorPlus, strAccuracy, dblRefPointValue, shtEncoderIndex, strAxisName, blnModulo, sngModuloLength)
 
@@ -257,8 +259,8 @@ Module Siemens840
         Dim strTemp As String
         Dim strModulo As String
         GenerateCompText = String.Empty
-        strStartText = GENERAL.getIni("Siemens 840D", "Header", "", IniFilename)
-        strEndText = GENERAL.getIni("Siemens 840D", "Footer", "", IniFilename)
+        strStartText = GENERAL.getIni("Siemens 840D", "Header", "error", IniFilename)
+        strEndText = GENERAL.getIni("Siemens 840D", "Footer", "error", IniFilename)
         If strStartText = "error" Then
             strStartText = "%_N_EECDAT_EEC_INI"
         End If
@@ -382,8 +384,9 @@ Module Siemens840
                 Loop Until S840DOldCompensation.sngMin <= 0
             End If
         End If
-        ' No path returns False; errors from opening or parsing the file are not caught here.
-        Return True
+        ' A file without a table (no $AA_ENC_COMP_MAX) is no 840D compensation file. Errors from
+        ' opening or parsing the file are not caught here.
+        Return S840DOldCompensation.sngComp.Length > 1
     End Function
 
     ''' <summary>

@@ -2,8 +2,8 @@ Imports NUnit.Framework
 
 ''' <summary>
 ''' Tests for the parameter and compensation file readers, the free parameter range bookkeeping, and
-''' parameter number parsing and formatting. The file-based tests read fixture files from fixed
-''' absolute paths, so they only pass where those files exist.
+''' parameter number parsing and formatting. The file-based tests read fixture files from the data
+''' folder beside the test assembly.
 ''' </summary>
 <TestFixture()> _
 Public Class UnitTest
@@ -42,7 +42,7 @@ Public Class UnitTest
         Dim blnPoss12Bit As Boolean
         Dim i As Integer
 
-        strFilename = "C:\Development\VS7\DraveRa.NET\UnitTestF15Parameter.txt"
+        strFilename = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "data", "UnitTestF15Parameter.txt")
         ' ReDim with upper bound 6 gives seven slots, 0 to 6.
         ReDim udtParam(6)
         Assert.IsTrue(ReadParameterFileF15(strFilename, udtParam, blnPoss12Bit))
@@ -110,7 +110,7 @@ Public Class UnitTest
     Sub ReadF15CompensationTest()
         Dim strFilename As String
         Dim shtComp() As Short
-        strFilename = "C:\Development\VS7\DraveRa.NET\UnitTestF15Compensation.txt"
+        strFilename = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "data", "UnitTestF15Compensation.txt")
         ' 3072 slots, indices 0 to 3071. The reader only has to report success here; no values are
         ' checked.
         ReDim shtComp(3071)
@@ -124,7 +124,7 @@ Public Class UnitTest
         Dim blnPoss12Bit As Boolean
         Dim i As Integer
 
-        strFilename = "C:\Development\VS7\DraveRa.NET\UnitTestF10Parameter.txt"
+        strFilename = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "data", "UnitTestF10Parameter.txt")
         ReDim udtParam(6)
         Assert.IsTrue(ReadParameterFileF10(strFilename, udtParam, blnPoss12Bit))
         Assert.IsFalse(blnPoss12Bit)
@@ -186,7 +186,7 @@ Public Class UnitTest
     Sub ReadF10CompensationTest()
         Dim strFilename As String
         Dim shtComp() As Short
-        strFilename = "C:\Development\VS7\DraveRa.NET\UnitTestF10Compensation.txt"
+        strFilename = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "data", "UnitTestF10Compensation.txt")
         ' 1024 slots, indices 0 to 1023.
         ReDim shtComp(1023)
         Assert.IsTrue(ReadCompensationFileF10(strFilename, shtComp))
@@ -199,7 +199,7 @@ Public Class UnitTest
         Dim blnPoss12Bit As Boolean
         Dim i As Integer
 
-        strFilename = "C:\Development\VS7\DraveRa.NET\UnitTestF30Parameter.txt"
+        strFilename = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "data", "UnitTestF30Parameter.txt")
         ' 32 axis slots, 0 to 31. Slot 31 is set up differently from slots 3 to 30 in every group
         ' below.
         ReDim udtParam(31)
@@ -326,7 +326,7 @@ Public Class UnitTest
         ' All three are Short arrays. sht holds 1536 points and shtPos/shtNeg hold 2560 each.
         Dim sht(), shtPos(), shtNeg() As Short
         Dim strFilename As String
-        strFilename = "C:\Development\VS7\DraveRa.NET\UnitTestF30Comp.txt"
+        strFilename = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "data", "UnitTestF30Comp.txt")
         ReDim sht(1535)
         ReDim shtPos(2559)
         ReDim shtNeg(2559)
@@ -346,7 +346,7 @@ Public Class UnitTest
         Dim sht(), shtPos(), shtNeg() As Short
         Dim i As Integer
         Dim strFilename As String
-        strFilename = "C:\Development\VS7\DraveRa.NET\UnitTestF30CompBidirection.txt"
+        strFilename = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "data", "UnitTestF30CompBidirection.txt")
         ReDim sht(1535)
         ReDim shtPos(2559)
         ReDim shtNeg(2559)
@@ -379,7 +379,7 @@ Public Class UnitTest
         Dim sht(), shtPos(), shtNeg() As Short
         Dim i As Integer
         Dim strFilename As String
-        strFilename = "C:\Development\VS7\DraveRa.NET\UnitTestF30CompBidirectionEx.txt"
+        strFilename = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "data", "UnitTestF30CompBidirectionEx.txt")
         ReDim sht(1535)
         ReDim shtPos(2559)
         ReDim shtNeg(2559)

@@ -64,7 +64,7 @@ Partial Friend Class frmAbout
         callb = AddressOf CalcModule.ThumbnailCallback
         ' The file is named Logo, with no extension, beside the program; FromFile throws when it
         ' is missing or not an image.
-        pict = System.Drawing.Image.FromFile(Microsoft.VisualBasic.Compatibility.VB6.Support.GetPath & "\Logo")
+        pict = System.Drawing.Image.FromFile(Microsoft.VisualBasic.Compatibility.VB6.Support.GetPath & "/Logo")
         ' Keeps the aspect ratio at the box height; a 400x200 image in the 85-pixel box becomes
         ' 170x85.
         Me.imgLogo.Image = pict.GetThumbnailImage(CInt((pict.Width * Me.imgLogo.Height) / pict.Height), Me.imgLogo.Height, callb, IntPtr.Zero)

@@ -65,6 +65,7 @@ Partial Class frmAutoRecType
 		Me.cmdCancel.Text = "&Cancel"
 		Me.cmdOK.BackColor = System.Drawing.SystemColors.Control
 		Me.cmdOK.Cursor = System.Windows.Forms.Cursors.Default
+		Me.cmdOK.DialogResult = System.Windows.Forms.DialogResult.OK
 		Me.cmdOK.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.cmdOK.ForeColor = System.Drawing.SystemColors.ControlText
 		Me.cmdOK.Location = New System.Drawing.Point(320, 16)

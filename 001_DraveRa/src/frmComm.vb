@@ -28,8 +28,9 @@ Friend Class frmComm
 
 	Public Shared Property DefInstance() As frmComm
 		Get
-			' A closed form is disposed, so the next access builds a new one and Load runs again.
-			If m_vb6FormDefInstance Is Nothing OrElse m_vb6FormDefInstance.IsDisposed Then
+			' A closed form (disposed, or only hidden when ShowDialog showed it) is replaced, so the next
+			' access builds a new one and Load runs again, as after Unload.
+			If m_vb6FormDefInstance Is Nothing OrElse m_vb6FormDefInstance.IsDisposed OrElse Not m_vb6FormDefInstance.Visible Then
 				m_InitializingDefInstance = True
 				m_vb6FormDefInstance = New frmComm()
 				m_InitializingDefInstance = False

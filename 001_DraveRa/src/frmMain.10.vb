@@ -46,7 +46,7 @@ Partial Friend Class frmMain
         GENERAL.GetRSSettings(cmbCType.Text)
 		If frmComm.DefInstance.ShowDialog() <> System.Windows.Forms.DialogResult.Cancel Then
 			System.Windows.Forms.Application.DoEvents()
-			If Not cFlag Then
+			If cFlag Then
                 GENERAL.WriteRSSettings(cmbCType.Text)
                 Comm1.CommPort = cPort
                 Comm1.Settings = cBaud & "," & cParity & "," & cDataBit & "," & cStopBit
@@ -321,7 +321,7 @@ Ausgang2:
 
         If frmComm.DefInstance.ShowDialog() <> System.Windows.Forms.DialogResult.Cancel Then
             System.Windows.Forms.Application.DoEvents()
-            If Not cFlag Then
+            If cFlag Then
                 Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
                 'Save Settings
                 GENERAL.WriteRSSettings(cmbCType.Text)

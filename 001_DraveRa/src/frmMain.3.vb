@@ -14,7 +14,8 @@ Partial Friend Class frmMain
 	Inherits System.Windows.Forms.Form
 
 	Private Sub cmdH2ParamFile_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdH2ParamFile.Click
-		
+		' A cancelled dialog (error 32755) leaves everything as it was.
+		On Error GoTo CloseErrParam
 		If Not ReadFileH2xx(gblnMachineIsInch) Then
 			MsgBox(IniLanguage.GetMessage("Read parameter file failed!"), MsgBoxStyle.Critical)
 			' The flag is cleared on failure, even if an earlier read had set it.
@@ -28,6 +29,9 @@ Partial Friend Class frmMain
 			CheckUnit(gblnMachineIsInch, gblnMeasurementIsInch)
 			UpdateHNDIntervalList()
 		End If
+		Exit Sub
+CloseErrParam: 
+		If Err.Number <> 32755 Then ShowError()
 	End Sub
 
 	Private Sub cmdH7CompFile_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdH7CompFile.Click
@@ -104,9 +108,8 @@ CloseExit:
 		
 CloseErrCompFile: 
 		' Error 32755 is the common dialog's cancel error, raised because CancelError is True.
-		' Cancelling the picker clears the table and leaves without showing an error.
+		' Cancelling the picker leaves the table as it was and shows no error.
 		If Err.Number = 32755 Then
-			Call ClearH7Table()
 			Resume CloseExit
 		End If
 		
@@ -153,8 +156,7 @@ CloseExit:
 		Exit Sub
 		
 CloseErrParam: 
-		' The label is cleared on every error, including a cancelled dialog.
-		lblH7ParamFile.Text = ""
+		' A cancelled dialog leaves the label as it was; any other error clears it.
 		If Err.Number = 32755 Then
 			Resume CloseExit
 		End If
@@ -573,6 +575,105 @@ CloseErr:
 		Dim Index As Short = imgArrow.GetIndex(eventSender)
 		imgArrow(0).Visible = True
 		imgArrow(1).Visible = False
+	End Sub
+
+	''' <summary>
+	''' Calculates the compensation of the chosen controller type from the checked sets of the
+	''' loaded measurement. The text goes to txtComp (the configuration file to txtConfig for TNC)
+	''' and the results frame shows the figures. A refused input or a failed calculation leaves
+	''' txtComp empty, and only a calculated text can be saved.
+	''' </summary>
+	Sub CalcComp()
+		Dim strCompensation As String
+		Dim sngModuloLength As Single
+		Dim sngRefErr21Diff As Single
+		Dim dblRefPointValue As Double
+		
+		On Error GoTo CalcComp_ErrorHandler
+		
+		ClearResults()
+		dblRefPointValue = String2Double(txtRefPointValue.Text)
+		Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
+		
+		Select Case cmbCType.Text
+			Case "Siemens 840D"
+				If Not Validate840DInput() Then GoTo CalcComp_ExitHere
+				If chkModulo840D.Checked Then sngModuloLength = String2Double(txtModuloLength840D.Text)
+				MakeSiemens840DCompensation(iRun, iPos, fTargetValue, fErrorValue, maxPos, lstMSet, dblRefPointValue, String2Double(txtInterval840D.Text), txtAxName840D.Text, CShort(txtEncoder840D.Text), txtAccuracy840D.Text, gblnForwardOnly, strCompensation, chkModulo840D.Checked, sngModuloLength, chkAccumulative840D.Checked, S840DOldCompensation)
+				txtComp.Text = strCompensation
+			Case "Beckhoff TwinCAT CNC"
+				If Not ValidateBeckhoffInput() Then GoTo CalcComp_ExitHere
+				If chkBeckhoffModulo.Checked Then sngModuloLength = String2Double(txtBeckhoffModuloLength.Text)
+				' Until an old compensation file is read the old table is an empty one.
+				If BeckhoffOldCompensation.sngTarget Is Nothing Then BeckhoffOldCompensation.Clear()
+				' The axis list holds the numbers 1 to 16.
+				MakeBeckhoffCompensation(iRun, iPos, fTargetValue, fErrorValue, maxPos, dblRefPointValue, chkBeckhoffBidirectional.Checked, lstMSet, cmbBeckhoffAxis.SelectedIndex + 1, chkBeckhoffAccumulative.Checked, txtComp, txtBeckhoffAxisName.Text, chkBeckhoffModulo.Checked, sngModuloLength, BeckhoffOldCompensation, gblnForwardOnly)
+			Case "Fanuc 16/18/160/180"
+				If Not ValidateFanucInput() Then GoTo CalcComp_ExitHere
+				' The old table is added when the parameters read are used; "+" is the positive
+				' reference direction.
+				MakeF16Compensation(iRun, iPos, fTargetValue, fErrorValue, maxPos, F16Par, gblnForwardOnly, lstMSet, chkBothDirection.Checked, String2Double(txtIntervalFanuc.Text), CShort(cmbFanucAx.Text), dblRefPointValue, CShort(txtOffSetFanuc.Text), chkUseParFanuc.Checked, CShort(txtMagFanuc.Text), String2Double(txtUnitFanuc.Text), String2Double(txtDUnitFanuc.Text), CShort(txtOffsetFanucNegative.Text), strCompensation, cmbRefDir.SelectedIndex = 0)
+				txtComp.Text = strCompensation
+			Case "Fanuc 30/31/32/300/310/320"
+				If Not ValidateFanucInput() Then GoTo CalcComp_ExitHere
+				MakeF30Compensation(iRun, iPos, fTargetValue, fErrorValue, maxPos, F30Par, gblnForwardOnly, lstMSet, chkBothDirection.Checked, String2Double(txtIntervalFanuc.Text), CShort(cmbFanucAx.Text), dblRefPointValue, CShort(txtOffSetFanuc.Text), chkUseParFanuc.Checked, CShort(txtMagFanuc.Text), String2Double(txtUnitFanuc.Text), String2Double(txtDUnitFanuc.Text), CShort(txtOffsetFanucNegative.Text), strCompensation, cmbRefDir.SelectedIndex = 0, chkInterpolation.Checked)
+				txtComp.Text = strCompensation
+			Case Else
+				If VB.Left(cmbCType.Text, 5) = "Fanuc" Then
+					If Not ValidateFanucInput() Then GoTo CalcComp_ExitHere
+				End If
+				' The other engines read the checked sets averaged into fM1/fE1, the index of the
+				' reference point in iRefPoint and the error span in maxError/minError. The error at
+				' the reference point is made zero.
+				ReDim fM1(maxPos)
+				ReDim fE1(maxPos)
+				ReDim fM2(maxPos)
+				ReDim fE2(maxPos)
+				iRefPoint = 0
+				maxError = 0
+				minError = 0
+				' Siemens 800 with 2D compensation has a second table, of the even (backward) runs.
+				If cmbCType.Text = "Siemens 800" Then i2DComp = chk2DMeasure.CheckState Else i2DComp = 0
+				If Not PrepareData(fM1, fE1, fM2, fE2, iRun, iPos, fTargetValue, fErrorValue, dblRefPointValue, i2DComp <> 0, iRefPoint, maxError, minError, sngRefErr21Diff, True, lstMSet, False, 0) Then GoTo CalcComp_ExitHere
+				' The backlash with the sign DisplayResult shows. The Fanuc 0i backlash parameter and
+				' the ND parameter files take it from here.
+				gsngBacklash = -CalculateAverageBacklash(iPos, iRun, fTargetValue, fErrorValue, lstMSet, maxPos, gblnForwardOnly)
+				Select Case cmbCType.Text
+					Case "Siemens 800"
+						CompPar800()
+					Case "Fanuc 0/00"
+						CompParF00()
+					Case "Fanuc 0i"
+						CompParF0i()
+					Case "Fanuc 10/11/12/100/110/120"
+						CompParF10()
+					Case "Fanuc 15"
+						CompParF15()
+					Case "Heidenhain TNC 426/430, iTNC530"
+						CompParHHtnc()
+					Case "Heidenhain ND 2xx B"
+						compParH2xx()
+					Case "Heidenhain ND 7xx"
+						' "08" models take up to 200 points at a typed interval
+						If Mid(cmbH7Model.Text, 13, 2) = "08" Then
+							compParH7xxNew()
+						Else
+							compParH7xx()
+						End If
+				End Select
+				If txtComp.Text <> "" And Not gblnForwardOnly Then lblBacklash.Text = VB6.Format(gsngBacklash, Bfmt & "0")
+		End Select
+		
+CalcComp_ExitHere: 
+		' A new table counts as unsaved until SaveComp writes it.
+		mblnDirty = (txtComp.Text <> "")
+		mnuFileSave.Enabled = mblnDirty
+		Me.Cursor = System.Windows.Forms.Cursors.Default
+		Exit Sub
+		
+CalcComp_ErrorHandler: 
+		Call GENERAL.ShowError()
+		Resume CalcComp_ExitHere
 	End Sub
 
 	Public Sub mLanguage_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mLanguage.Popup

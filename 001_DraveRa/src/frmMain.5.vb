@@ -305,10 +305,10 @@ Partial Friend Class frmMain
 
                         Do
                             CMDialog1.ShowSave()
-                            If CMDialog1.FileName = lblH7CompFile.Tag Or CMDialog1.FileName = strNewFolder Then
+                            If CMDialog1.FileName = lblH7CompFile.Tag Or CMDialog1.FileName = strNewFolder & strNewFilename Then
                                 MsgBox(IniLanguage.GetMessage("New compensation file name cannot be the same as old compensation file name or parameter file name."), MsgBoxStyle.Critical)
                             End If
-                        Loop Until (CMDialog1.FileName <> strNewFolder) And (CMDialog1.FileName <> lblH7CompFile.Tag)
+                        Loop Until (CMDialog1.FileName <> strNewFolder & strNewFilename) And (CMDialog1.FileName <> lblH7CompFile.Tag)
                         strNewFilenameConfig = CMDialog1.FileName
                         iDoc = FreeFile()
                         FileOpen(iDoc, strNewFilenameConfig, OpenMode.Output)
@@ -366,7 +366,7 @@ Partial Friend Class frmMain
                             If ReadFileH7xx(lblH7ParamFile.Tag, gblnMachineIsInch) Then
                                 gblnMachineParameterRead = True
                                 mTomm.Enabled = False
-                                mTomm.Enabled = False
+                                mToInch.Enabled = False
                             Else
                                 gblnMachineParameterRead = False
                             End If

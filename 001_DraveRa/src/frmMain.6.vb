@@ -353,6 +353,7 @@ ERRORHANDLER:
 					Array.Clear(F16Comp, 0, F16Comp.Length)
 				End If
 			End If
+L2: 
 			' Setting -1 and then 0 makes SelectedIndexChanged fire even if index 0 was already
 			' selected.
 			cmbFanucAx.SelectedIndex = -1
@@ -371,6 +372,8 @@ EXITSUB:
 		Exit Sub
 		
 ERRORHANDLER: 
+		' A cancelled compensation dialog still shows the parameters just read.
+		If Err.Number = 32755 And iResp = vbYes Then Resume L2
 		Resume EXITSUB
 	End Sub
 	
@@ -446,6 +449,7 @@ ERRORHANDLER:
 				chkUseParFanuc.Enabled = False
 				chkUseParFanuc.CheckState = System.Windows.Forms.CheckState.Unchecked
 			End If
+L2: 
 			cmbFanucAx.SelectedIndex = -1
 			cmbFanucAx.SelectedIndex = 0
 			mTomm.Enabled = False
@@ -459,6 +463,7 @@ EXITSUB:
 		Exit Sub
 		
 ErrorHandler: 
+		If Err.Number = 32755 And iResp = vbYes Then Resume L2
 		If Err.Number = 32755 Then
 			Resume EXITSUB
 		Else
@@ -541,6 +546,7 @@ ErrorHandler:
 				chkUseParFanuc.CheckState = System.Windows.Forms.CheckState.Unchecked
 
 			End If
+L2: 
 			cmbFanucAx.SelectedIndex = -1
 			cmbFanucAx.SelectedIndex = 0
 			mTomm.Enabled = False
@@ -554,6 +560,7 @@ EXITSUB:
 		Exit Sub
 
 ErrorHandler: 
+		If Err.Number = 32755 And iResp = vbYes Then Resume L2
 		If Err.Number = 32755 Then
 			Resume EXITSUB
 		Else

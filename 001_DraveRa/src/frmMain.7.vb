@@ -69,6 +69,7 @@ Partial Friend Class frmMain
 					Array.Clear(F10Comp, 0, F10Comp.Length)
 				End If
 			End If
+L2: 
 			' Setting -1 before 0 makes SelectedIndexChanged fire even when index 0 was already
 			' selected. The axis view is then refilled from the parameters just read.
 			cmbFanucAx.SelectedIndex = -1
@@ -87,9 +88,10 @@ L0:
 		Exit Sub
 		
 L1: 
-		' With CancelError set, pressing Cancel in the dialog raises error 32755. It leaves
-		' silently through L0 and keeps the earlier state, so cancelling either dialog is not
-		' reported as an error.
+		' With CancelError set, pressing Cancel in the dialog raises error 32755. Cancelling the
+		' parameter dialog leaves silently through L0 and keeps the earlier state; cancelling the
+		' compensation dialog still shows the parameters just read.
+		If Err.Number = 32755 And ans = MsgBoxResult.Yes Then Resume L2
 		If Err.Number = 32755 Then Resume L0
 		
 		ShowError()
@@ -153,6 +155,7 @@ L1:
 					Array.Clear(F00Comp, 0, F00Comp.Length)
 				End If
 			End If
+L2: 
 			cmbFanucAx.SelectedIndex = -1
 			cmbFanucAx.SelectedIndex = 0
 			mTomm.Enabled = False
@@ -165,6 +168,7 @@ L0:
 		Exit Sub
 		
 L1: 
+		If Err.Number = 32755 And ans = MsgBoxResult.Yes Then Resume L2
 		If Err.Number = 32755 Then Resume L0
 		
 		ShowError()
@@ -227,6 +231,7 @@ L1:
 					Array.Clear(F0iComp, 0, F0iComp.Length)
 				End If
 			End If
+L2: 
 			cmbFanucAx.SelectedIndex = -1
 			cmbFanucAx.SelectedIndex = 0
 			mTomm.Enabled = False
@@ -239,6 +244,7 @@ L0:
 		Exit Sub
 		
 L1: 
+		If Err.Number = 32755 And ans = MsgBoxResult.Yes Then Resume L2
 		If Err.Number = 32755 Then Resume L0
 		
 		ShowError()

@@ -23,10 +23,6 @@ Partial Friend Class frmMain
         Dim strInifilapath As String
 
 
-        For iline = 1 To 300
-            gstrNDParam(iline) = ""
-        Next iline
-
         Select Case Strings.Left(cmbH2Model.Text, 8)
             Case "ND-221 B"
                 CMDialog1.DialogTitle = IniLanguage.GetMessage("Select Heidenhain ND221B parameter file to open")
@@ -55,6 +51,9 @@ Partial Friend Class frmMain
 
         'nome del file di compensazione scelto dall'utente
         strFname = CMDialog1.FileName
+        For iline = 1 To 300
+            gstrNDParam(iline) = ""
+        Next iline
         lblH2ParamFile.Text = CMDialog1.FileTitle
         ' Lets the label repaint before the file read blocks the form.
         System.Windows.Forms.Application.DoEvents()
@@ -128,11 +127,8 @@ ErrHandler:
 
 ErrorHandlerResume:
         ' 32755 is the Common Dialog cancel error raised because CancelError is True. It is
-        ' treated as success, so the label and parameter lines are not cleared on this path.
-        If Err.Number = 32755 Then
-            ReadFileH2xx = True
-            Resume ErrHandler
-        End If
+        ' passed on to the caller, which leaves the label and parameter lines as they were.
+        If Err.Number = 32755 Then Err.Raise(Err.Number)
         ShowError()
         lblH2ParamFile.Text = ""
         Resume ErrHandler
@@ -242,12 +238,8 @@ ErrHandler:
         Exit Function
 
 ErrorHandlerResume:
-        ' 32755 is treated as success, so ReadFileH7xx returns True and the parameter lines are
-        ' kept.
-        If Err.Number = 32755 Then
-            ReadFileH7xx = True
-            Resume ErrHandler
-        End If
+        ' 32755, a cancelled dialog, is passed on to the caller and never counts as a read.
+        If Err.Number = 32755 Then Err.Raise(Err.Number)
         ShowError()
         lblH7ParamFile.Text = ""
         Resume ErrHandler
@@ -277,7 +269,7 @@ ErrorHandlerResume:
             GoTo ErrHandler
         End If
         'controll of the Model setting
-        If cmbH7Model.Text <> strSubString Then
+        If Strings.Left(cmbH7Model.Text, 6) <> strSubString Then
             If MsgBox(IniLanguage.GetMessage("Model not compatible with current setting. Do you want to change model Setting accordingly?"), MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.No Then GoTo ErrHandler
             cmbH7Model.Text = strSubString
         End If

@@ -116,7 +116,7 @@ ShowError:
     strUnit = Microsoft.VisualBasic.Left(strString, 8)
     Select Case strUnit
       Case "ND-221 B", "ND-231 B", "ND-281 B"
-        If cmbH2Model.Text <> strUnit Then
+        If Microsoft.VisualBasic.Left(cmbH2Model.Text, 8) <> strUnit Then
           If MsgBox(IniLanguage.GetMessage("Model not compatible with current setting. Do you want to change model Setting accordingly?"), MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.No Then
             ' Declining returns False, which clears the table on exit.
             GoTo ExitTheFun

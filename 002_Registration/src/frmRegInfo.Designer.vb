@@ -993,7 +993,7 @@ Partial Class frmRegInfo
         Me.CheckBox12.RightToLeft = CType(resources.GetObject("CheckBox12.RightToLeft"), System.Windows.Forms.RightToLeft)
         Me.CheckBox12.Size = CType(resources.GetObject("CheckBox12.Size"), System.Drawing.Size)
         Me.CheckBox12.TabIndex = CType(resources.GetObject("CheckBox12.TabIndex"), Integer)
-        Me.CheckBox12.Tag = "Fanuc 00"
+        Me.CheckBox12.Tag = "Fanuc 0i"
         Me.CheckBox12.Text = resources.GetString("CheckBox12.Text")
         Me.CheckBox12.TextAlign = CType(resources.GetObject("CheckBox12.TextAlign"), System.Drawing.ContentAlignment)
         Me.CheckBox12.Visible = CType(resources.GetObject("CheckBox12.Visible"), Boolean)

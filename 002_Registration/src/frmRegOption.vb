@@ -22,7 +22,7 @@ Public Class frmRegOption
     Private mstrRegKeyName As String
     Private mstrAppName As String
     Private mstrRegEmail As String
-    Private mstrLicense As String
+    Private mstrLicense As String = "Not registered"
     Private mintLicenseOption As Integer
     Private mstrUserName As String
     Private mstrLanguage As String

@@ -67,13 +67,14 @@ Namespace AxMSComDlg
 
         Private Sub Show(ByVal dlg As FileDialog)
             dlg.Title = DialogTitle
-            dlg.Filter = Filter
+            dlg.Filter = Filter.TrimEnd("|"c) ' the Common Dialog control took a filter ending in "|"
             dlg.FilterIndex = Math.Max(1, CInt(FilterIndex))
             dlg.DefaultExt = DefaultExt.TrimStart("*"c, "."c)
             dlg.FileName = FileName
             If InitDir <> "" AndAlso IO.Directory.Exists(InitDir) Then dlg.InitialDirectory = InitDir
             If dlg.ShowDialog() = DialogResult.OK Then
-                FileName = dlg.FileName
+                ' In Windows form: the program cuts the folder at the last "\" (MONO_IOMAP=all opens it).
+                FileName = dlg.FileName.Replace("/"c, "\"c)
                 FileTitle = IO.Path.GetFileName(dlg.FileName)
             ElseIf CancelError Then
                 Err.Raise(CancelErrorNumber, "CommonDialog", "Cancel was selected.", "cmdlg98.chm", CancelErrorNumber)

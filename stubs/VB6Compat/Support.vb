@@ -13,13 +13,22 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         End Function
 
         ''' <summary>The folder of the running program, without a trailing separator (App.Path).</summary>
+        <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>
         Public Function GetPath() As String
-            Return System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetEntryAssembly().Location)
+            Return System.IO.Path.GetDirectoryName(ProgramAssembly(System.Reflection.Assembly.GetCallingAssembly()).Location)
         End Function
 
         ''' <summary>The running program's file name without extension (App.EXEName).</summary>
+        <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>
         Public Function GetEXEName() As String
-            Return System.IO.Path.GetFileNameWithoutExtension(System.Reflection.Assembly.GetEntryAssembly().Location)
+            Return System.IO.Path.GetFileNameWithoutExtension(ProgramAssembly(System.Reflection.Assembly.GetCallingAssembly()).Location)
+        End Function
+
+        ''' <summary>The program's assembly; in a host without one (a test runner) the caller's.</summary>
+        Private Function ProgramAssembly(ByVal caller As System.Reflection.Assembly) As System.Reflection.Assembly
+            Dim entry As System.Reflection.Assembly = System.Reflection.Assembly.GetEntryAssembly()
+            If entry Is Nothing Then Return caller
+            Return entry
         End Function
 
         Public Function GetItemData(ByVal list As Object, ByVal index As Integer) As Integer

@@ -1,0 +1,7 @@
+[Setup]
+Title=Test
+[Message]
+File received and saved=Datei empfangen und gespeichert
+[frmLanguage]
+Language=Sprache
+&Cancel=&Abbrechen
