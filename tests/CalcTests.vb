@@ -54,20 +54,21 @@ Public Class CalcTests
         frm.txtComp.Text = ""
     End Sub
 
-    ' Answers the dialog a test waits in, from quAnswer, and closes any other box. The texts are kept.
+    ' Answers the dialog a test waits in from quAnswer (Mono's file dialog: its one editable combo box
+    ' takes the name) and closes any other box. The texts are kept.
     Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs)
-        Dim strButton As String = Nothing
         For Each frmOpen As Form In Application.OpenForms.Cast(Of Form).ToArray()
             If frmOpen Is frm Then Continue For
             lstShown.Add(frmOpen.Text & ": " & MessageText(frmOpen))
+            Dim astrButton() As String = {}
             Dim cboName As ComboBox = frmOpen.Controls.OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-            If cboName IsNot Nothing Then
+            If quAnswer.Count > 0 AndAlso cboName IsNot Nothing Then
                 cboName.Text = quAnswer.Dequeue()
-                strButton = If(TypeOf frmOpen.Tag Is SaveFileDialog OrElse frmOpen.Controls.OfType(Of Button).Any(Function(b) b.Text = "Save"), "Save", "Open")
+                astrButton = New String() {"Save", "Open"}
             ElseIf quAnswer.Count > 0 AndAlso (quAnswer.Peek() = "Yes" Or quAnswer.Peek() = "No") Then
-                strButton = quAnswer.Dequeue()
+                astrButton = New String() {quAnswer.Dequeue()}
             End If
-            Dim btn As Button = frmOpen.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = strButton)
+            Dim btn As Button = frmOpen.Controls.OfType(Of Button).FirstOrDefault(Function(b) astrButton.Contains(b.Text.Replace("&", "")))
             If btn IsNot Nothing Then btn.PerformClick() Else frmOpen.Close()
         Next
     End Sub

@@ -20,18 +20,14 @@ Public Class CommTests
 
     <OneTimeSetUp>
     Public Sub Init()
-        ' One folder (and pty) per run, so that runs side by side do not share a port.
+        ' One folder (and pty) per run, so that runs side by side do not share a port. It is left in
+        ' place: Mono's file dialog starts the next time in the folder it last showed.
         mstrDir = IO.Path.Combine(IO.Path.GetTempPath(), "DraveRa.CommTests." & Process.GetCurrentProcess().Id)
         IO.Directory.CreateDirectory(mstrDir)
         IniFilename = IO.Path.Combine(mstrDir, "DraveRa.ini")
         ' ACK waits give up after 2 s (1.5 to 2.5 s, as the program rounds the start time).
         IO.File.WriteAllText(IniFilename, "[Settings]" & vbCrLf & "TimeOut=2" & vbCrLf & "[Fanuc 0i]" & vbCrLf & "Footer=%" & vbCrLf)
         Environment.SetEnvironmentVariable("MSCOMM_COM1", IO.Path.Combine(mstrDir, "ttyA"))
-    End Sub
-
-    <OneTimeTearDown>
-    Public Sub Done()
-        IO.Directory.Delete(mstrDir, True)
     End Sub
 
     <SetUp>
@@ -91,6 +87,8 @@ Public Class CommTests
     ' Runs the action with the dialog timer on; after 30 s every dialog is closed, so that a
     ' transfer that hangs fails instead of blocking the run.
     Private Sub Drive(ByVal act As Action)
+        ' The file dialog starts in the file's folder (else where Mono's dialog was last).
+        frmMain.DefInstance.CMDialog1.InitDir = IO.Path.GetDirectoryName(mstrFile)
         mdatEnd = Now.AddSeconds(30)
         Using tmr As New Timer()
             tmr.Interval = 100
@@ -101,28 +99,33 @@ Public Class CommTests
         Assert.Less(Now, mdatEnd, "transfer did not end")
     End Sub
 
+    ' Each answer is posted, so that a tick never waits in a dialog that the answer opens.
     Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs)
         Dim frm As Form
         For Each frm In Application.OpenForms.Cast(Of Form).ToArray()
-            If Not frm.Visible OrElse TypeOf frm Is frmMain Then
-            ElseIf Now > mdatEnd Then
-                If TypeOf frm Is frmWait Then CancelIT = True
-                If TypeOf frm Is frmSendWait Then CancelAutoSend = True
-                frm.Close()
-            ElseIf TypeOf frm Is frmComm Then
-                mblnFree = DirectCast(frm, frmComm).optParity(2).Enabled
-                DirectCast(frm, frmComm).optBaudrate(6).Checked = True
-                DirectCast(frm, frmComm).cmdOK.PerformClick()
-            ElseIf TypeOf frm Is frmAutoRecType Then
-                DirectCast(frm, frmAutoRecType).optAutoTrans(mintRecType).Checked = True
-                DirectCast(frm, frmAutoRecType).cmdOK.PerformClick()
-            ElseIf frm.GetType().Name = "MessageBoxForm" Then
-                mlstShown.Add(MessageText(frm))
-                frm.Close()
-            ElseIf frm.GetType().DeclaringType Is GetType(CommonDialog) Then
-                FillFileDialog(frm)
-            End If
+            If frm.Visible AndAlso Not TypeOf frm Is frmMain Then frm.BeginInvoke(New Action(Of Form)(AddressOf AnswerForm), frm)
         Next
+    End Sub
+
+    Private Sub AnswerForm(ByVal frm As Form)
+        If Not frm.Visible Then
+        ElseIf Now > mdatEnd Then
+            If TypeOf frm Is frmWait Then CancelIT = True
+            If TypeOf frm Is frmSendWait Then CancelAutoSend = True
+            frm.Close()
+        ElseIf TypeOf frm Is frmComm Then
+            mblnFree = DirectCast(frm, frmComm).optParity(2).Enabled
+            DirectCast(frm, frmComm).optBaudrate(6).Checked = True
+            DirectCast(frm, frmComm).cmdOK.PerformClick()
+        ElseIf TypeOf frm Is frmAutoRecType Then
+            DirectCast(frm, frmAutoRecType).optAutoTrans(mintRecType).Checked = True
+            DirectCast(frm, frmAutoRecType).cmdOK.PerformClick()
+        ElseIf frm.GetType().Name = "MessageBoxForm" Then
+            mlstShown.Add(MessageText(frm))
+            frm.Close()
+        ElseIf frm.GetType().DeclaringType Is GetType(CommonDialog) Then
+            FillFileDialog(frm)
+        End If
     End Sub
 
     ' Mono's file dialog: the file name box is its only editable combo box.
@@ -221,8 +224,8 @@ Public Class CommTests
         Assert.AreEqual(IO.File.ReadAllBytes(mstrFile), IO.File.ReadAllBytes(IO.Path.Combine(mstrDir, "unit", "received.txt")))
     End Sub
 
-    ' A unit that does not answer: the first acknowledgement wait ends after TimeOut, and no file
-    ' is sent.
+    ' A unit that does not answer: the first acknowledgement wait ends after TimeOut with its
+    ' message, and nothing is sent.
     <Test>
     Public Sub AutoSendH2NoAnswerTimesOut()
         Dim frm As frmMain = frmMain.DefInstance

@@ -208,18 +208,18 @@ Public Class ParameterTests
         frm.cmbH2Model.SelectedIndex = 4 ' ND-281 B, 64 points
         Assert.AreEqual("(64", frm.lblPoints200.Text)
 
-        Assert.AreEqual(0, ReadWith(DataFile("nd281_param.txt")).Count)
+        CollectionAssert.IsEmpty(ReadWith(DataFile("nd281_param.txt")))
         Assert.AreEqual("nd281_param.txt", frm.lblH2ParamFile.Text)
         Assert.AreEqual("ND-281 B", gstrNDParam(3))
         Assert.IsTrue(gblnMachineParameterRead)
         Assert.IsFalse(gblnMachineIsInch)
 
         ' A cancelled dialog leaves the parameters as they were
-        Assert.AreEqual(0, ReadWith("Cancel").Count)
+        CollectionAssert.IsEmpty(ReadWith("Cancel"))
         Assert.AreEqual("nd281_param.txt", frm.lblH2ParamFile.Text)
         Assert.AreEqual("ND-281 B", gstrNDParam(3))
 
-        Assert.AreEqual(0, ReadCompWith(DataFile("nd281_comp64.txt")).Count)
+        CollectionAssert.IsEmpty(ReadCompWith(DataFile("nd281_comp64.txt")))
         Assert.AreEqual("nd281_comp64.txt", frm.lblH2CompFile.Text)
         Assert.AreEqual(10, H2Table.Dist)
         Assert.AreEqual(10, VB6.GetItemData(frm.cmbH2Interval, frm.cmbH2Interval.SelectedIndex))
@@ -231,8 +231,8 @@ Public Class ParameterTests
         frm.cmbH2Model.SelectedIndex = 5 ' ND-281 B, 200 points
         Assert.AreEqual("(200", frm.lblPoints200.Text)
         Assert.AreEqual("", frm.lblH2ParamFile.Text)
-        Assert.AreEqual(0, ReadCompWith(DataFile("nd281_comp200.txt")).Count)
-        Assert.AreEqual(2.5, H2Table.interval, 0.000001)
+        CollectionAssert.IsEmpty(ReadCompWith(DataFile("nd281_comp200.txt")))
+        Assert.AreEqual(2.5, String2Double(frm.txtH2Interval.Text), 0.000001)
         Assert.AreEqual(5, H2Table.Count)
         Assert.AreEqual(0.01, H2Table.Point(4), 0.000001)
     End Sub
@@ -243,11 +243,11 @@ Public Class ParameterTests
         frm.cmbH7Model.SelectedIndex = 3 ' ND-760, 200 points
         Assert.AreEqual("(200", frm.lblPoints700.Text)
 
-        Assert.AreEqual(0, ReadWith(DataFile("nd760_param.txt")).Count)
+        CollectionAssert.IsEmpty(ReadWith(DataFile("nd760_param.txt")))
         Assert.AreEqual("nd760_param.txt", frm.lblH7ParamFile.Text)
         Assert.AreEqual("ND-760", gstrNDParam(3))
 
-        Assert.AreEqual(0, ReadCompWith(DataFile("nd760_comp200.txt")).Count)
+        CollectionAssert.IsEmpty(ReadCompWith(DataFile("nd760_comp200.txt")))
         Assert.AreEqual("nd760_comp200.txt", frm.lblH7CompFile.Text)
         Assert.AreEqual(2.5, String2Double(frm.txtH7Interval.Text), 0.000001)
         Assert.AreEqual(-5, H7Table.Datum, 0.000001)
@@ -255,7 +255,7 @@ Public Class ParameterTests
         Assert.AreEqual(0.007, H7Table.Point(3), 0.000001)
 
         frm.cmbH7Model.SelectedIndex = 2 ' ND-760, 64 points
-        Assert.AreEqual(0, ReadCompWith(DataFile("nd760_comp64.txt")).Count)
+        CollectionAssert.IsEmpty(ReadCompWith(DataFile("nd760_comp64.txt")))
         Assert.AreEqual(10, VB6.GetItemData(frm.cmbH7Interval, frm.cmbH7Interval.SelectedIndex))
         Assert.AreEqual(0.01, H7Table.Point(4), 0.000001)
     End Sub

@@ -949,7 +949,9 @@ Module F16
             Application.DoEvents()
         Catch ex As Exception
             ' Any failure, such as a missing file, a short bit string or a non-numeric value, is
-            ' reported and returns False. F16Parameters may then be only partly filled.
+            ' reported and returns False. F16Parameters may then be only partly filled. The file is
+            ' closed, so it can be opened again at once, e.g. as the parameter file of another type.
+            If streamtxt IsNot Nothing Then streamtxt.Close()
             MsgBox(ex.ToString, MsgBoxStyle.Critical, "Error")
             ReadParameterFileF16 = False
         End Try

@@ -43,19 +43,21 @@ Friend Class frmHHset
 	
 	Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
 		Selected = -2
-		' Hiding keeps the form alive so the caller can still read Selected and Copy.
+		' Hiding keeps the form alive so the caller can still read Selected and Copy. The other
+		' buttons end the dialog through DialogResult, which keeps it alive as well and gives the
+		' main window back its input on every platform.
 		Me.Hide()
 	End Sub
 	
 	Private Sub cmdCopy_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCopy.Click
 		Selected = lstSet.SelectedIndex
 		Copy = True
-		Me.Hide()
+		Me.DialogResult = System.Windows.Forms.DialogResult.OK
 	End Sub
 	
 	Private Sub cmdNew_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdNew.Click
 		Selected = -1
-		Me.Hide()
+		Me.DialogResult = System.Windows.Forms.DialogResult.OK
 	End Sub
 	
 	Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
@@ -63,7 +65,7 @@ Friend Class frmHHset
 		Selected = lstSet.SelectedIndex
 		Copy = False
 		
-		Me.Hide()
+		Me.DialogResult = System.Windows.Forms.DialogResult.OK
 	End Sub
 	
 	Private Sub Command1_Click()

@@ -315,6 +315,7 @@ ShowError:
         ' The interval is read as a number from columns 17-29 into H2Table.interval; the list
         ' below works from H2Table.Dist, which this function does not set.
         H2Table.interval = Val(strUnit)
+        txtH2Interval.Text = VB6.Format(H2Table.interval, Bfmt)
         ' The interval list is rebuilt only when the model list has an even number of entries.
         If cmbH2Model.Items.Count Mod 2 = 0 Then
           If (cmbH2Interval.Items.Count = 0) Or ((cmbH2Interval.Items.Count = 1) And (H2Table.Dist > 0)) Then

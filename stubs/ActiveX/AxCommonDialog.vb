@@ -71,7 +71,10 @@ Namespace AxMSComDlg
             dlg.FilterIndex = Math.Max(1, CInt(FilterIndex))
             dlg.DefaultExt = DefaultExt.TrimStart("*"c, "."c)
             dlg.FileName = FileName
-            If InitDir <> "" AndAlso IO.Directory.Exists(InitDir) Then dlg.InitialDirectory = InitDir
+            ' As the Windows dialog: the start folder, else the file name's folder, else the current one
+            Dim folder As String = InitDir
+            If (folder = "" OrElse Not IO.Directory.Exists(folder)) AndAlso FileName <> "" Then folder = IO.Path.GetDirectoryName(IO.Path.GetFullPath(FileName))
+            dlg.InitialDirectory = If(IO.Directory.Exists(folder), folder, Environment.CurrentDirectory).Replace("\"c, IO.Path.DirectorySeparatorChar)
             If dlg.ShowDialog() = DialogResult.OK Then
                 ' In Windows form: the program cuts the folder at the last "\" (MONO_IOMAP=all opens it).
                 FileName = dlg.FileName.Replace("/"c, "\"c)

@@ -37,7 +37,6 @@ nd)
     if [[ $rec != *"$esc"* ]]; then printf '%s\r' "$rec" >> "$out"; continue; fi
     printf '%s' "${rec%%"$esc"*}" >> "$out"
     cmd=${rec#*"$esc"}
-    echo "$(date +%S.%N) $cmd" >> /tmp/h6/peer.log
     case $cmd in
       S0000) ent=0 item=0 ;;
       [ST][0-9][0-9][0-9][0-9])

@@ -1,2 +1,0 @@
-Partial Friend Class frmMain
-End Class
