@@ -696,6 +696,7 @@ cmbCType_ErrorHandler:
                 cmbH7Axis.SelectedIndex = 0
             Case "Beckhoff TwinCAT CNC"
                 frmBeckhoff.Visible = True
+                If cmbBeckhoffAxis.SelectedIndex < 0 Then cmbBeckhoffAxis.SelectedIndex = 0
             Case Else
                 ' Fanuc: one frame for every model, with as many axes as its parameter array
                 frmF16C.Visible = True
