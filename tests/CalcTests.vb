@@ -73,14 +73,6 @@ Public Class CalcTests
         Next
     End Sub
 
-    ' The text of a message box form: Mono keeps it in a private field of the form.
-    Private Function MessageText(ByVal frmBox As Form) As String
-        For Each fld As Reflection.FieldInfo In frmBox.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-            If fld.FieldType Is GetType(String) AndAlso CStr(fld.GetValue(frmBox)) <> frmBox.Text Then Return CStr(fld.GetValue(frmBox))
-        Next
-        Return ""
-    End Function
-
     Private Function DataFile(ByVal strName As String) As String
         Return IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "data", "calc", strName)
     End Function

@@ -149,15 +149,6 @@ Public Class CommTests
         Next
     End Sub
 
-    ' The text of a message box form: Mono keeps it in a private field of the form.
-    Private Function MessageText(ByVal frmBox As Form) As String
-        Dim fld As Reflection.FieldInfo
-        For Each fld In frmBox.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-            If fld.FieldType Is GetType(String) AndAlso CStr(fld.GetValue(frmBox)) <> frmBox.Text Then Return CStr(fld.GetValue(frmBox))
-        Next
-        Return frmBox.Text
-    End Function
-
     ' Communication > Send: the file goes out as it is, with the port settings chosen in frmComm,
     ' which are then kept in the type's section of the .ini.
     <Test>

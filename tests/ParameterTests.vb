@@ -71,12 +71,6 @@ Public Class ParameterTests
         End Function
 
         ' Mono keeps the text of a message box in a private field of the form.
-        Private Function MessageText(ByVal frmBox As Form) As String
-            For Each fld As Reflection.FieldInfo In frmBox.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                If fld.FieldType Is GetType(String) AndAlso CStr(fld.GetValue(frmBox)) <> frmBox.Text Then Return CStr(fld.GetValue(frmBox))
-            Next
-            Return frmBox.Text
-        End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
             mtmrTick.Dispose()

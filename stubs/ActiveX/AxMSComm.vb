@@ -124,22 +124,17 @@ Namespace AxMSCommLib
             End Set
         End Property
 
-        ''' <summary>Characters waiting in the receive buffer; setting 0 empties it.</summary>
-        Public Property InBufferCount As Short
+        ''' <summary>Characters waiting in the receive buffer.</summary>
+        Public ReadOnly Property InBufferCount As Short
             Get
                 SyncLock mInBuffer
                     Return CShort(Math.Min(mInBuffer.Length, Short.MaxValue))
                 End SyncLock
             End Get
-            Set(ByVal value As Short)
-                SyncLock mInBuffer
-                    mInBuffer.Length = 0
-                End SyncLock
-            End Set
         End Property
 
         ''' <summary>Output is written through at once, so nothing waits to be sent.</summary>
-        Public Property OutBufferCount As Short
+        Public ReadOnly Property OutBufferCount As Short
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
