@@ -158,6 +158,25 @@ Public Class CalcTests
         AssertLines(Calc(FANUC16, "10"), "N03605 A1 P 00000000", "N03620 A1 P 101", "N03621 A1 P 100", "N03622 A1 P 104", "N03623 A1 P 1", "N03624 A1 P 10000", "N10100 P 0", "N10101 P-3", "N10104 P-3")
     End Sub
 
+    ' The reference at the first target is sample 0, and adding the old table (reference 10,
+    ' interval 100) pairs the points at the same distance from the reference: new corrections
+    ' -1 -2 0 1 0 plus old 2 0 -1 1 0 after its reference.
+    <Test>
+    Public Sub CalcFanuc16ReferenceAtFirstPointAddsOldTable()
+        Dim sngTarget() As Single = {0, 0, 100, 200, 300, 400, 500}
+        Dim sngError() As Single = {0, 0, 0.001, 0.003, 0.003, 0.002, 0.002}
+        Dim shtAct, shtCount, shtRef, shtMax As Short
+        Dim shtValue() As Short = Nothing
+        Array.Copy(New Short() {0, 2, 0, -1, 1, 0}, 0, F16Comp, 10, 6)
+        F16Par(0) = New F16Params With {.shtStartPointNr = 10, .shtStopPointNr = 15, .shtRefPointNr = 10, .sngInterval = 100, .shtMagnifier = 1, .sngDMUnit = 0.001}
+
+        Assert.IsTrue(CalcCompParamF16(1, 100, 10, 1, 0.001, 1, sngTarget, sngError, True, F16Comp, shtAct, shtCount, shtValue, shtRef, shtMax, 1, New F16Params(6) {}, CompensationType.Average))
+        Assert.AreEqual(0, shtRef)
+        Assert.AreEqual(New Short() {0, 1, -2, -1, 2, 0}, shtValue)
+        F16Par(0) = Nothing
+        Array.Clear(F16Comp, 10, 6)
+    End Sub
+
     <Test>
     Public Sub CalcFanuc30BothDirections()
         ' Each direction zero at the reference; the backlash 0.005 mm is -5 increments in 3627.

@@ -140,11 +140,12 @@ Module F16
                     ' The inner loop restarts at 2 for every sample, and every branch exits after
                     ' one hit, so each outer pass adds exactly one sample. The reference sample is
                     ' the new one when it lands on the reference measurement point; once that
-                    ' point has been passed, it is the sample before.
+                    ' point has been passed, it is the sample before. A reference at the first
+                    ' target is sample 0.
                     If (i = shtRefPointIndex) And (shtRefPar = 0) Then
                         shtRefPar = sngArrBias.Length - 1
                         Exit For
-                    ElseIf (i > shtRefPointIndex) And (shtRefPar = 0) Then
+                    ElseIf (i > shtRefPointIndex) And (shtRefPar = 0) And (shtRefPointIndex > 1) Then
                         shtRefPar = sngArrBias.Length - 2
                         Exit For
                     Else
@@ -185,10 +186,10 @@ Module F16
                 For i = shtStartNum To shtEndNum
                     shtCompSum = shtCompSum + Val(shtF16Comp(i))
                     ' Summing stops at the first old point whose distance from the old reference
-                    ' point reaches the new sample's distance from the new reference. Example: old
-                    ' interval 10, old reference 5, new interval 10, shtRefPar 3, j = 5: (i - 4) *
-                    ' 10 >= 20 first holds at i = 6.
-                    If (i + 1 - shtPEPosition) * sngPEInterval >= (j - shtRefPar) * sngCompInterval Then
+                    ' point reaches the new point's distance from the new reference, as in
+                    ' CalcCompParamF30. Example: old interval 10, old reference 5, new interval
+                    ' 10, shtRefPar 3, j = 5: (i - 4) * 10 >= 30 first holds at i = 7.
+                    If (i + 1 - shtPEPosition) * sngPEInterval >= (j + 1 - shtRefPar) * sngCompInterval Then
                         Exit For
                     End If
                 Next
