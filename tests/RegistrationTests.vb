@@ -73,6 +73,11 @@ Public Class RegistrationTests
         Assert.IsTrue(later.ReadDateRegistry(mstrKey))
         Assert.AreEqual("false", later.Valid)
         Assert.AreEqual(Today, later.InstallDate)
+
+        ' With the date removed the key still counts, so no new trial starts.
+        Registry.CurrentUser.OpenSubKey(mstrKey, True).DeleteValue("InstallDate")
+        Assert.IsTrue(later.IsDateRegExist(mstrKey))
+        Assert.IsFalse(later.ReadDateRegistry(mstrKey))
     End Sub
 
     ' A stored registration is read back as a registered copy, but its key is refused.

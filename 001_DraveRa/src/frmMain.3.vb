@@ -489,6 +489,8 @@ CloseExit:
 CloseErr: 
 		
 		Call GENERAL.ShowError()
+		' An error before the licence check has passed ends the program as a failed check does.
+		If Not bOkReg Then End
 		Resume CloseExit
 		
 	End Sub

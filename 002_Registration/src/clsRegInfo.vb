@@ -78,12 +78,12 @@ Public Class clsRegInfo
         key.Close()
     End Sub
 
-    ''' <summary>True once an install date has been stored.</summary>
+    ''' <summary>True once the date key exists, whether or not its date can be read.</summary>
     Public Function IsDateRegExist(ByVal keyName As String) As Boolean
         Dim key As RegistryKey = Registry.CurrentUser.OpenSubKey(keyName)
         If key Is Nothing Then Return False
-        IsDateRegExist = key.GetValue("InstallDate") IsNot Nothing
         key.Close()
+        Return True
     End Function
 
     ''' <summary>Stores InstallDate. False if the registry cannot be written.</summary>
