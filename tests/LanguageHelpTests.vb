@@ -27,7 +27,7 @@ Public Class LanguageHelpTests
         ' A form's captions come from its own section.
         Using frm As New frmLanguage()
             IniLanguage.GetCaption(frm)
-            Assert.AreEqual("Sprache", frm.Text)
+            Assert.AreEqual("Sprache wählen", frm.Text)
             Assert.AreEqual("&Abbrechen", frm.cmdCancel.Text)
             Assert.AreEqual("&OK", frm.cmdOK.Text)
         End Using

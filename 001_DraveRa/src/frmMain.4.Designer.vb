@@ -2584,15 +2584,15 @@ Partial Friend Class frmMain
 		Me.tlbMain.OcxState = CType(resources.GetObject("tlbMain.OcxState"), System.Windows.Forms.AxHost.State)
 		Me.tlbMain.Size = New System.Drawing.Size(769, 40)
 		Me.tlbMain.TabIndex = 95
-		Me.tlbMain.AddButton("OPEN_FILE", "Open", "Open measurement file")
-		Me.tlbMain.AddButton("READ_FILE", "Param", "Read machine parameters")
-		Me.tlbMain.AddButton("CALCULATE", "Calc", "Calculate compensation")
-		Me.tlbMain.AddButton("SAVE", "Save", "Save compensation")
-		Me.tlbMain.AddButton("SEND_RS", "Send", "Send file RS232")
-		Me.tlbMain.AddButton("RECEIVE_RS", "Recv", "Receive file RS232")
-		Me.tlbMain.AddButton("AUTOSEND", "ASend", "Automatic send")
-		Me.tlbMain.AddButton("AUTORECEIVE", "ARecv", "Automatic receive")
-		Me.tlbMain.AddButton("EXIT", "Exit", "Exit")
+		Me.tlbMain.Buttons.Add(, "OPEN_FILE", "Open").ToolTipText = "Open measurement file"
+		Me.tlbMain.Buttons.Add(, "READ_FILE", "Param").ToolTipText = "Read machine parameters"
+		Me.tlbMain.Buttons.Add(, "CALCULATE", "Calc").ToolTipText = "Calculate compensation"
+		Me.tlbMain.Buttons.Add(, "SAVE", "Save").ToolTipText = "Save compensation"
+		Me.tlbMain.Buttons.Add(, "SEND_RS", "Send").ToolTipText = "Send file RS232"
+		Me.tlbMain.Buttons.Add(, "RECEIVE_RS", "Recv").ToolTipText = "Receive file RS232"
+		Me.tlbMain.Buttons.Add(, "AUTOSEND", "ASend").ToolTipText = "Automatic send"
+		Me.tlbMain.Buttons.Add(, "AUTORECEIVE", "ARecv").ToolTipText = "Automatic receive"
+		Me.tlbMain.Buttons.Add(, "EXIT", "Exit").ToolTipText = "Exit"
 		'
 		'frmLicense
 		'

@@ -19,6 +19,8 @@ Friend Class frmSplash
 			End If
 		End If
 		InitializeComponent()
+		' Here, not in Load: frmMain_Load puts the licence text in before it shows the splash.
+		IniLanguage.GetCaption(Me)
 	End Sub
 
 	Private Sub InitializeComponent()

@@ -1,34 +1,61 @@
 ' Stand-in for the Windows Common Controls ActiveX toolbar and image list (AxMSComctlLib.AxToolbar,
-' AxMSComctlLib.AxImageList, MSComctlLib.Button), which cannot be had here. A panel of plain
-' buttons with the members the program calls.
+' AxMSComctlLib.AxImageList, MSComctlLib.Buttons/Button), which cannot be had here. A tool strip
+' whose buttons, like the real toolbar's, are no child controls, with the members the program calls.
 Imports System.ComponentModel
 
 Namespace MSComctlLib
     Public Class Button
-        Friend ReadOnly Control As New System.Windows.Forms.Button
-        Friend ToolTip As ToolTip
-        Private mToolTipText As String = ""
+        Friend ReadOnly Item As New ToolStripButton With {.AutoSize = False, .Size = New Drawing.Size(46, 36)}
 
         Public Property Key As String
 
         Public Property Caption As String
             Get
-                Return Control.Text
+                Return Item.Text
             End Get
             Set(ByVal value As String)
-                Control.Text = value
+                Item.Text = value
             End Set
         End Property
 
         Public Property ToolTipText As String
             Get
-                Return mToolTipText
+                Return Item.ToolTipText
             End Get
             Set(ByVal value As String)
-                mToolTipText = value
-                If ToolTip IsNot Nothing Then ToolTip.SetToolTip(Control, value)
+                Item.ToolTipText = value
             End Set
         End Property
+    End Class
+
+    Public Class Buttons
+        Implements IEnumerable
+
+        Private ReadOnly mItems As ToolStripItemCollection
+
+        Friend Sub New(ByVal items As ToolStripItemCollection)
+            mItems = items
+        End Sub
+
+        ''' <summary>Adds a button at the right end of the bar.</summary>
+        Public Function Add(Optional ByVal Index As Object = Nothing, Optional ByVal Key As Object = Nothing, Optional ByVal Caption As Object = Nothing) As Button
+            Dim btn As New Button With {.Key = Key, .Caption = Caption}
+            btn.Item.Tag = btn
+            mItems.Add(btn.Item)
+            Return btn
+        End Function
+
+        Public ReadOnly Property Count As Integer
+            Get
+                Return mItems.Count
+            End Get
+        End Property
+
+        Public Iterator Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+            For Each item As ToolStripItem In mItems
+                Yield item.Tag
+            Next
+        End Function
     End Class
 End Namespace
 
@@ -44,26 +71,25 @@ Namespace AxMSComctlLib
     Public Delegate Sub IToolbarEvents_ButtonClickEventHandler(ByVal sender As Object, ByVal e As IToolbarEvents_ButtonClickEvent)
 
     Public Class AxToolbar
-        Inherits Panel
+        Inherits ToolStrip
         Implements ISupportInitialize
 
-        Public ReadOnly Buttons As New List(Of MSComctlLib.Button)
-        Private ReadOnly mToolTip As New ToolTip
+        Public ReadOnly Property Buttons As New MSComctlLib.Buttons(Items)
         Public Property OcxState As AxHost.State
         Public Event ButtonClick As IToolbarEvents_ButtonClickEventHandler
 
-        ''' <summary>Adds a button at the right end of the bar.</summary>
-        Public Function AddButton(ByVal key As String, ByVal caption As String, ByVal toolTipText As String) As MSComctlLib.Button
-            Dim btn As New MSComctlLib.Button With {.Key = key}
-            btn.ToolTip = mToolTip
-            btn.Caption = caption
-            btn.ToolTipText = toolTipText
-            btn.Control.SetBounds(Buttons.Count * 48 + 2, 2, 46, 36)
-            AddHandler btn.Control.Click, Sub() RaiseEvent ButtonClick(Me, New IToolbarEvents_ButtonClickEvent(btn))
-            Buttons.Add(btn)
-            Controls.Add(btn.Control)
-            Return btn
-        End Function
+        Public Sub New()
+            MyBase.New()
+            ' Sized by the form, as the real control; captions in the form's font.
+            AutoSize = False
+            GripStyle = ToolStripGripStyle.Hidden
+            ResetFont()
+        End Sub
+
+        Protected Overrides Sub OnItemClicked(ByVal e As ToolStripItemClickedEventArgs)
+            MyBase.OnItemClicked(e)
+            RaiseEvent ButtonClick(Me, New IToolbarEvents_ButtonClickEvent(e.ClickedItem.Tag))
+        End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub

@@ -43,7 +43,9 @@ static void trim(const char **s, size_t *n)
 
 static int same(const char *s, size_t n, const char *name)
 {
-    return strlen(name) == n && strncasecmp(s, name, n) == 0;
+    size_t m = strlen(name);
+    trim(&name, &m);
+    return m == n && strncasecmp(s, name, n) == 0;
 }
 
 /* Where Key lies in the first [App] section of d: sec_end is the offset after the last non-blank

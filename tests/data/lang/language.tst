@@ -3,5 +3,5 @@ Title=Test
 [Message]
 File received and saved=Datei empfangen und gespeichert
 [frmLanguage]
-Language=Sprache
+Language=Sprache wählen
 &Cancel=&Abbrechen
