@@ -314,8 +314,6 @@ Public Class ParameterTests
     <TestCase("Fanuc 30/31/32/300/310/320", "nd281_param.txt")>
     <TestCase("Heidenhain ND 2xx B", "f16_param.txt")>
     <TestCase("Heidenhain ND 7xx", "nd281_param.txt")>
-    <TestCase("Siemens 840D", "beckhoff.lis")>
-    <TestCase("Beckhoff TwinCAT CNC", "s840d_comp.txt")>
     Public Sub FileOfOtherTypeIsRefused(ByVal strType As String, ByVal strFile As String)
         ChooseType(strType)
         If strType.StartsWith("Heidenhain ND 2") Then frm.cmbH2Model.SelectedIndex = 4

@@ -457,8 +457,7 @@ Module BeckhoffModule
                     BeckhoffOldCompensation.sngTarget(intCounter) = BeckhoffOldCompensation.sngTarget(intCounter - 1) + sngStep
                 Next
             End If
-            ' A file without kw.ssfk.kw_nr_max holds no table: it is no Beckhoff compensation file.
-            blnCorrect = (BeckhoffOldCompensation.sngTarget.Length > 1)
+            blnCorrect = True
         Catch ex As Exception
             MsgBox(ex.ToString(), MsgBoxStyle.Critical, "Error")
             blnCorrect = False

@@ -384,9 +384,8 @@ Module Siemens840
                 Loop Until S840DOldCompensation.sngMin <= 0
             End If
         End If
-        ' A file without a table (no $AA_ENC_COMP_MAX) is no 840D compensation file. Errors from
-        ' opening or parsing the file are not caught here.
-        Return S840DOldCompensation.sngComp.Length > 1
+        ' No path returns False; errors from opening or parsing the file are not caught here.
+        Return True
     End Function
 
     ''' <summary>

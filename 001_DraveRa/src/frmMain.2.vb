@@ -596,7 +596,7 @@ UpdateHNDIntervalListError:
         End If
         txtIntervalFanuc.Text = VB6.Format(sngInterval, "0.0#######")
         txtUnitFanuc.Text = VB6.Format(sngMUnit, "0.0#######")
-        txtDUnitFanuc.Text = VB6.Format(sngDMUnit / sngMUnit, "0.0#######")
+        txtDUnitFanuc.Text = VB6.Format(If(sngMUnit = 0, 0, sngDMUnit / sngMUnit), "0.0#######")
 
 cmbFanucAx_ExitHere:
         Exit Sub

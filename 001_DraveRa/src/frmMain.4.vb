@@ -256,7 +256,9 @@ PROC_ERR:
         Dim intPosition As Integer
         On Error GoTo PROC_ERR
 
-        ' First the file type, then the file. Cancel in either dialog leaves everything as it was.
+        ' First the file type, then the file. Cancel (or the close box) in either dialog leaves
+        ' everything as it was.
+        frmFileType.DefInstance.fsel = -1
         frmFileType.DefInstance.ShowDialog()
         intFileType = frmFileType.DefInstance.fsel
         If intFileType = -1 Then Exit Sub

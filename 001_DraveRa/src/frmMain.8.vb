@@ -238,8 +238,12 @@ ErrHandler:
         Exit Function
 
 ErrorHandlerResume:
-        ' 32755, a cancelled dialog, is passed on to the caller and never counts as a read.
-        If Err.Number = 32755 Then Err.Raise(Err.Number)
+        ' 32755 is treated as success, so ReadFileH7xx returns True and the parameter lines are
+        ' kept.
+        If Err.Number = 32755 Then
+            ReadFileH7xx = True
+            Resume ErrHandler
+        End If
         ShowError()
         lblH7ParamFile.Text = ""
         Resume ErrHandler

@@ -5,7 +5,6 @@ Imports System.ComponentModel
 
 Namespace MSComDlgLib
     Public Enum FileOpenConstants
-        cdlOFNReadOnly = &H1
         cdlOFNOverwritePrompt = &H2
         cdlOFNHideReadOnly = &H4
         cdlOFNFileMustExist = &H1000
@@ -41,10 +40,7 @@ Namespace AxMSComDlg
         End Sub
 
         ''' <summary>Setting 1 shows the Open dialog, 2 the Save dialog.</summary>
-        Public Property Action As Short
-            Get
-                Return 0
-            End Get
+        Public WriteOnly Property Action As Short
             Set(ByVal value As Short)
                 If value = MSComDlgLib.ActionConstants.cdlActionOpen Then ShowOpen()
                 If value = MSComDlgLib.ActionConstants.cdlActionSave Then ShowSave()

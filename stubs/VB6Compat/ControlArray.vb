@@ -11,9 +11,6 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
 
         Private ReadOnly mItems As New SortedDictionary(Of Short, T)
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(ByVal container As IContainer)
             If container IsNot Nothing Then container.Add(Me)
         End Sub
