@@ -25,8 +25,8 @@ Public Class CommTests
         mstrDir = IO.Path.Combine(IO.Path.GetTempPath(), "DraveRa.CommTests." & Process.GetCurrentProcess().Id)
         IO.Directory.CreateDirectory(mstrDir)
         IniFilename = IO.Path.Combine(mstrDir, "DraveRa.ini")
-        ' ACK waits give up after 2 s (1.5 to 2.5 s, as the program rounds the start time).
-        IO.File.WriteAllText(IniFilename, "[Settings]" & vbCrLf & "TimeOut=2" & vbCrLf & "[Fanuc 0i]" & vbCrLf & "Footer=%" & vbCrLf)
+        ' The settings the program ships with (ACK TimeOut, each type's Footer), none added here.
+        IO.File.Copy(IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "..", "..", "..", "..", "001_DraveRa", "src", "DraveRa.ini"), IniFilename, True)
         Environment.SetEnvironmentVariable("MSCOMM_COM1", IO.Path.Combine(mstrDir, "ttyA"))
     End Sub
 

@@ -25,8 +25,7 @@ Partial Friend Class frmMain
 
         Dim TOut As Short ' sec
 
-        ' A missing TimeOut key gives Val("") = 0, so every acknowledgement wait times out almost
-        ' at once. A value above 32767 overflows Short and goes to Ausgang2.
+        ' TimeOut comes with DraveRa.ini. A value above 32767 overflows Short and goes to Ausgang2.
         TOut = Val(GENERAL.getIni("Settings", "TimeOut", "", IniFilename))
 		
 		Dim FilNr As Short

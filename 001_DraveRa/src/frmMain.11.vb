@@ -26,8 +26,7 @@ Partial Friend Class frmMain
         Dim nLength As Short
         CancelIT = False
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
-        ' TimeOut is in seconds. A missing or non-numeric setting gives 0, so every ACK wait times
-        ' out almost at once.
+        ' TimeOut is in seconds; it comes with DraveRa.ini.
         nLength = Val(getIni("Settings", "TimeOut", "", IniFilename))
         sFilter = "*"
         Buff2 = VB6.GetPath() & "\SydalorDraveRaTempFile.txt"

@@ -1,7 +1,9 @@
 ' Stand-in for the Microsoft Comm ActiveX control (AxMSCommLib.AxMSComm), which cannot be had here.
 ' It moves bytes for real. Which device COMn is comes from the environment variable MSCOMM_COMn,
 ' else the appSettings key COMn of the program's .config, else /dev/ttyS(n-1). A device that
-' System.IO.Ports cannot open as a serial port (such as a pty from socat) is used as a plain file.
+' System.IO.Ports cannot open as a serial port (such as a pty from socat) is used as a plain file,
+' opened twice: the read thread and Output do not share a FileStream (whose one buffer is not safe
+' for two threads: it can put a command on the line twice).
 Imports System.ComponentModel
 Imports System.IO
 Imports System.IO.Ports
@@ -17,6 +19,7 @@ Namespace AxMSCommLib
         Private ReadOnly mInBuffer As New StringBuilder
         Private mPort As SerialPort
         Private mStream As Stream
+        Private mInStream As Stream
         Private mReader As Thread
 
         Public Property OcxState As AxHost.State
@@ -55,16 +58,18 @@ Namespace AxMSCommLib
                 mPort.Handshake = CType(Handshaking, Handshake)
                 mPort.Open()
                 mStream = mPort.BaseStream
+                mInStream = mStream
             Catch ex As Exception
                 mPort = Nothing
                 Try
-                    mStream = New FileStream(path, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1)
+                    mStream = New FileStream(path, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
+                    mInStream = New FileStream(path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite, 1)
                 Catch
                     Err.Raise(8002, "MSComm", "Invalid port number")
                 End Try
             End Try
             mReader = New Thread(AddressOf ReadLoop) With {.IsBackground = True}
-            mReader.Start(mStream)
+            mReader.Start(mInStream)
         End Sub
 
         Private Shared Function ParityOf(ByVal letter As String) As Parity
@@ -95,7 +100,7 @@ Namespace AxMSCommLib
         Private Sub Close()
             Dim s As Stream = mStream
             mStream = Nothing
-            If mPort IsNot Nothing Then mPort.Close() Else s.Close()
+            If mPort IsNot Nothing Then mPort.Close() Else s.Close() : mInStream.Close()
             mPort = Nothing
             SyncLock mInBuffer
                 mInBuffer.Length = 0
