@@ -9,10 +9,8 @@ Imports System.Linq
 <TestFixture>
 Public Class CalcTests
     Private frm As frmMain
-    Private tmrAnswer As Timer
     ' The answers for the next dialogs: a file name for a file dialog, "Yes" or "No" for a question.
-    Private ReadOnly quAnswer As New Queue(Of String)
-    Private ReadOnly lstShown As New List(Of String)
+    Private ans As Answerer
     Private strDir As String
 
     <OneTimeSetUp>
@@ -42,35 +40,14 @@ Public Class CalcTests
         Next
         TNC.Comma = "."
         TNC.CompExtension = ".vnc"
-        tmrAnswer = New Timer With {.Interval = 100}
-        AddHandler tmrAnswer.Tick, AddressOf Answer
-        tmrAnswer.Start()
+        ans = New Answerer()
     End Sub
 
     <OneTimeTearDown>
     Public Sub Done()
-        tmrAnswer.Dispose()
+        ans.Dispose()
         ' No save prompt is left for the tests after these
         frm.txtComp.Text = ""
-    End Sub
-
-    ' Answers the dialog a test waits in from quAnswer (Mono's file dialog: its one editable combo box
-    ' takes the name) and closes any other box. The texts are kept.
-    Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs)
-        For Each frmOpen As Form In Application.OpenForms.Cast(Of Form).ToArray()
-            If frmOpen Is frm Then Continue For
-            lstShown.Add(frmOpen.Text & ": " & MessageText(frmOpen))
-            Dim astrButton() As String = {}
-            Dim cboName As ComboBox = frmOpen.Controls.OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-            If quAnswer.Count > 0 AndAlso cboName IsNot Nothing Then
-                cboName.Text = quAnswer.Dequeue()
-                astrButton = New String() {"Save", "Open"}
-            ElseIf quAnswer.Count > 0 AndAlso (quAnswer.Peek() = "Yes" Or quAnswer.Peek() = "No") Then
-                astrButton = New String() {quAnswer.Dequeue()}
-            End If
-            Dim btn As Button = frmOpen.Controls.OfType(Of Button).FirstOrDefault(Function(b) astrButton.Contains(b.Text.Replace("&", "")))
-            If btn IsNot Nothing Then btn.PerformClick() Else frmOpen.Close()
-        Next
     End Sub
 
     Private Function DataFile(ByVal strName As String) As String
@@ -92,7 +69,7 @@ Public Class CalcTests
         frm.txtHHdatum.Text = "-" & strRef
         frm.cmbH2Model.SelectedIndex = 0 : frm.cmbH7Model.SelectedIndex = 0
         If setInput IsNot Nothing Then setInput()
-        lstShown.Clear()
+        ans.Shown.Clear()
         frm.mnuFileCalc.PerformClick()
         Return frm.txtComp.Text
     End Function
@@ -131,7 +108,7 @@ Public Class CalcTests
     Public Sub CalcFanuc00()
         ' Interval 10 mm in 0.001 increments, reference point 1, then -3 increments per interval
         AssertLines(Calc(FANUC00, "10"), "%", "N0712 P10000", "N1000 P 1", "N1001 P 0", "N1002 P-3", "N1005 P-3")
-        StringAssert.Contains("N0011#0 is 0 and N0011#1 is 0", String.Join("|", lstShown))
+        StringAssert.Contains("N0011#0 is 0 and N0011#1 is 0", String.Join("|", ans.Shown))
     End Sub
 
     <Test>
@@ -221,7 +198,7 @@ Public Class CalcTests
     <Test>
     Public Sub ZeroIntervalIsRefused()
         Assert.AreEqual("", Calc(FANUC16, "10", Sub() frm.txtIntervalFanuc.Text = "0"))
-        CollectionAssert.Contains(lstShown, "DraveRa: Value not in valid area!")
+        CollectionAssert.Contains(ans.Shown, "Value not in valid area!")
         Assert.IsFalse(frm.mnuFileSave.Enabled)
     End Sub
 
@@ -229,7 +206,7 @@ Public Class CalcTests
     Public Sub SaveCompensationFile()
         Dim strFile As String = IO.Path.Combine(strDir, "f0i.txt")
         Calc(FANUC0i, "10")
-        quAnswer.Enqueue(strFile)
+        ans.Add(strFile)
         frm.mnuFileSave.PerformClick()
         Assert.AreEqual(frm.txtComp.Text & vbCrLf, IO.File.ReadAllText(strFile))
         ' The folder is kept for the next save, Windows style
@@ -242,11 +219,11 @@ Public Class CalcTests
         Dim strPar As String = IO.Path.Combine(strDir, "f16par.txt")
         ' File > Read Parameters, no compensation file, then the area from 100 with reference 101
         Calc(FANUC16, "10", Sub()
-                                quAnswer.Enqueue(DataFile("f16par.txt")) : quAnswer.Enqueue("No")
+                                ans.Add(DataFile("f16par.txt"), "No")
                                 frm.mParameters.PerformClick()
                                 frm.txtOffSetFanuc.Text = "100" : frm.txtMagFanuc.Text = "1" : frm.txtDUnitFanuc.Text = "1"
                             End Sub)
-        quAnswer.Enqueue(strFile) : quAnswer.Enqueue("Yes") : quAnswer.Enqueue(strPar)
+        ans.Add(strFile, "Yes", strPar)
         frm.mnuFileSave.PerformClick()
         Assert.IsTrue(IO.File.Exists(strFile))
         Dim strText As String = IO.File.ReadAllText(strPar)
@@ -262,7 +239,7 @@ Public Class CalcTests
         Calc(HEIDENHAIN_TNC, "10")
         Dim strComp As String = frm.txtComp.Text
         ' Changing the reference point asks to save the table first
-        quAnswer.Enqueue("Yes") : quAnswer.Enqueue(IO.Path.Combine(strDir, "1comp.com"))
+        ans.Add("Yes", IO.Path.Combine(strDir, "1comp.com"))
         frm.txtRefPointValue.Text = "0"
         Assert.AreEqual(strComp & vbCrLf, IO.File.ReadAllText(IO.Path.Combine(strDir, "1comp.com")))
         StringAssert.StartsWith("BEGIN COMP    .CMA ACT:0" & vbCrLf & "NR    1" & vbCrLf & "0     1COMP", IO.File.ReadAllText(IO.Path.Combine(strDir, "comp.cma")))
@@ -274,15 +251,15 @@ Public Class CalcTests
         Dim strComp As String = IO.Path.Combine(strDir, "nd.txt")
         Dim strPar As String = IO.Path.Combine(strDir, "ndpar.txt")
         Calc(HEIDENHAIN_ND200, "0", Sub()
-                                        quAnswer.Enqueue(DataFile("ndpar.txt"))
+                                        ans.Add(DataFile("ndpar.txt"))
                                         frm.mParameters.PerformClick()
                                     End Sub)
-        quAnswer.Enqueue(strComp) : quAnswer.Enqueue("Yes") : quAnswer.Enqueue(strPar)
+        ans.Add(strComp, "Yes", strPar)
         frm.mnuFileSave.PerformClick()
         ' Multi-point compensation on, the backlash as shown replaces the old one
         Assert.AreEqual(New String() {"*", "ND-221 B", "P01       INCH =      0", "P40       COMP. =   COMP. MULTI =      2", "P42      BKLASH =   -    0.0050", "*"}, IO.File.ReadAllLines(strPar))
         ' The table reads back by File > Read Compensation
-        quAnswer.Enqueue(strComp)
+        ans.Add(strComp)
         frm.mnuFileComp.PerformClick()
         Assert.AreEqual(41, H2Table.Count)
         Assert.AreEqual(0.012, H2Table.Point(40), 0.00001)

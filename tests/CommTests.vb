@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports System.Linq
 
 ' Communication (J9, J10): Communication > Send / Receive and the automatic ND 2xx B / ND 7xx
 ' transfers, from the menu handlers, against the device stand-in stubs/NDPeer/ndpeer.sh that socat
@@ -84,32 +83,23 @@ Public Class CommTests
         Return strUnit
     End Function
 
-    ' Runs the action with the dialog timer on; after 30 s every dialog is closed, so that a
-    ' transfer that hangs fails instead of blocking the run.
+    ' Runs the action with the dialogs answered (the file dialog takes mstrFile); after 30 s every
+    ' dialog is closed, so that a transfer that hangs fails instead of blocking the run.
     Private Sub Drive(ByVal act As Action)
         ' The file dialog starts in the file's folder (else where Mono's dialog was last).
         frmMain.DefInstance.CMDialog1.InitDir = IO.Path.GetDirectoryName(mstrFile)
         mdatEnd = Now.AddSeconds(30)
-        Using tmr As New Timer()
-            tmr.Interval = 100
-            AddHandler tmr.Tick, AddressOf Answer
-            tmr.Start()
+        Using ans As New Answerer(AddressOf AnswerForm)
+            ans.Add(mstrFile)
             act()
+            mlstShown.AddRange(ans.Shown)
         End Using
         Assert.Less(Now, mdatEnd, "transfer did not end")
     End Sub
 
-    ' Each answer is posted, so that a tick never waits in a dialog that the answer opens.
-    Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs)
-        Dim frm As Form
-        For Each frm In Application.OpenForms.Cast(Of Form).ToArray()
-            If frm.Visible AndAlso Not TypeOf frm Is frmMain Then frm.BeginInvoke(New Action(Of Form)(AddressOf AnswerForm), frm)
-        Next
-    End Sub
-
-    Private Sub AnswerForm(ByVal frm As Form)
-        If Not frm.Visible Then
-        ElseIf Now > mdatEnd Then
+    ' The port settings and the transfer type as a user chooses them; the wait windows stay open.
+    Private Function AnswerForm(ByVal frm As Form) As Boolean
+        If Now > mdatEnd Then
             If TypeOf frm Is frmWait Then CancelIT = True
             If TypeOf frm Is frmSendWait Then CancelAutoSend = True
             frm.Close()
@@ -120,34 +110,11 @@ Public Class CommTests
         ElseIf TypeOf frm Is frmAutoRecType Then
             DirectCast(frm, frmAutoRecType).optAutoTrans(mintRecType).Checked = True
             DirectCast(frm, frmAutoRecType).cmdOK.PerformClick()
-        ElseIf frm.GetType().Name = "MessageBoxForm" Then
-            mlstShown.Add(MessageText(frm))
-            frm.Close()
-        ElseIf frm.GetType().DeclaringType Is GetType(CommonDialog) Then
-            FillFileDialog(frm)
+        Else
+            Return TypeOf frm Is frmWait OrElse TypeOf frm Is frmSendWait
         End If
-    End Sub
-
-    ' Mono's file dialog: the file name box is its only editable combo box.
-    Private Sub FillFileDialog(ByVal frm As Form)
-        Dim lst As New List(Of Control)
-        Dim ctl As Control
-        AllControls(frm, lst)
-        For Each ctl In lst
-            If TypeOf ctl Is ComboBox AndAlso DirectCast(ctl, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then ctl.Text = mstrFile
-        Next
-        For Each ctl In lst
-            If TypeOf ctl Is Button AndAlso (ctl.Text = "Open" OrElse ctl.Text = "Save") Then DirectCast(ctl, Button).PerformClick()
-        Next
-    End Sub
-
-    Private Sub AllControls(ByVal ctlParent As Control, ByVal lst As List(Of Control))
-        Dim ctl As Control
-        For Each ctl In ctlParent.Controls
-            lst.Add(ctl)
-            AllControls(ctl, lst)
-        Next
-    End Sub
+        Return True
+    End Function
 
     ' Communication > Send: the file goes out as it is, with the port settings chosen in frmComm,
     ' which are then kept in the type's section of the .ini.

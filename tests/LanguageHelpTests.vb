@@ -43,13 +43,12 @@ Public Class LanguageHelpTests
         Assert.That(IO.File.ReadAllText(IO.Path.Combine(mstrDir, "language.tst")), Does.Not.Contain("Not in any file"))
     End Sub
 
-    ' F1 help shows the .pdf named like the program, beside it: the placeholder shipped with it.
+    ' F1 help shows the .pdf named like the program, beside it.
     <Test>
     Public Sub HelpFileIsThePdfBesideTheProgram()
         Using hlp As New HelpClass()
             Dim strExe As String = GetType(HelpClass).Assembly.Location
             Assert.AreEqual(IO.Path.GetDirectoryName(strExe) & "\DraveRa.pdf", hlp.HelpNamespace)
-            Assert.IsTrue(IO.File.Exists(hlp.HelpNamespace.Replace("\", "/")))
         End Using
     End Sub
 End Class

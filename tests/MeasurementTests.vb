@@ -73,29 +73,15 @@ Public Class MeasurementTests
     <Test>
     Public Sub WrongFormatEndsInReadersMessage()
         Dim frm As frmMain = frmMain.DefInstance
-        Dim lstShown As New List(Of String)
-        Dim blnRet As Boolean = True
 
         Assert.IsTrue(frm.ReadMFile(MeasureFileType.Jena, DataFile("meas_jena.txt")))
 
         ' A Jena file read as Optodyne: the reader's message box is closed as soon as it shows.
-        Using tmrClose As New Timer()
-            tmrClose.Interval = 100
-            AddHandler tmrClose.Tick, Sub()
-                                          For Each frmOpen As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                              If frmOpen IsNot frm Then
-                                                  lstShown.Add(MessageText(frmOpen))
-                                                  frmOpen.Close()
-                                              End If
-                                          Next
-                                      End Sub
-            tmrClose.Start()
-            blnRet = frm.ReadMFile(MeasureFileType.Optodyne, DataFile("meas_jena.txt"))
+        Using ans As New Answerer()
+            Assert.IsFalse(frm.ReadMFile(MeasureFileType.Optodyne, DataFile("meas_jena.txt")))
+            Assert.AreEqual(1, ans.Shown.Count)
+            StringAssert.Contains("cannot recognize the format of the measurement file", ans.Shown(0))
         End Using
-
-        Assert.IsFalse(blnRet)
-        Assert.AreEqual(1, lstShown.Count)
-        StringAssert.Contains("cannot recognize the format of the measurement file", lstShown(0))
         ' Nothing is left loaded: no sets, no file name, nothing to calculate or convert.
         Assert.IsFalse(gblnMeasurementRead)
         Assert.AreEqual(0, frm.lstMSet.Items.Count)

@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports System.Linq
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 ' Read machine parameters (J5) and old compensation tables (J6): File > Read Parameters (ReadFile)
@@ -8,74 +7,6 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 ' answered by a timer. Files: data/param and the UnitTest fixtures in data.
 <TestFixture>
 Public Class ParameterTests
-
-    ' Answers the modal windows of a read in turn: a file dialog takes the next path, frmHHset
-    ' the next button, a message box "Yes"/"No" when that is next, else OK. With no answer left
-    ' a dialog is cancelled, so no test can hang.
-    Private Class Answerer
-        Implements IDisposable
-        Public ReadOnly Messages As New List(Of String)
-        Private ReadOnly mqAnswers As New Queue(Of String)
-        Private WithEvents mtmrTick As New Timer With {.Interval = 50}
-
-        Public Sub New()
-            mtmrTick.Start()
-        End Sub
-
-        Public Sub Add(ByVal strAnswers() As String)
-            Messages.Clear()
-            For Each strAnswer As String In strAnswers
-                mqAnswers.Enqueue(strAnswer)
-            Next
-        End Sub
-
-        Private Function NextAnswer() As String
-            If mqAnswers.Count = 0 Then Return "Cancel"
-            Return mqAnswers.Dequeue()
-        End Function
-
-        Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs) Handles mtmrTick.Tick
-            For Each frmOpen As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                If frmOpen Is frmMain.DefInstance OrElse Not frmOpen.Visible Then Continue For
-                If TypeOf frmOpen Is frmHHset Then
-                    Select Case NextAnswer()
-                        Case "OK" : frmHHset.DefInstance.cmdOK.PerformClick()
-                        Case Else : frmHHset.DefInstance.cmdCancel.PerformClick()
-                    End Select
-                ElseIf frmOpen.GetType().Name = "MessageBoxForm" Then
-                    Messages.Add(MessageText(frmOpen))
-                    If mqAnswers.Count > 0 AndAlso (mqAnswers.Peek() = "Yes" Or mqAnswers.Peek() = "No") Then
-                        frmOpen.DialogResult = [Enum].Parse(GetType(DialogResult), mqAnswers.Dequeue())
-                    Else
-                        frmOpen.DialogResult = DialogResult.OK
-                    End If
-                ElseIf frmOpen.AcceptButton IsNot Nothing Then
-                    ' Mono's file dialog: the editable combo box holds the file name
-                    Dim strFile As String = NextAnswer()
-                    If strFile = "Cancel" Then
-                        frmOpen.DialogResult = DialogResult.Cancel
-                    Else
-                        FileNameBox(frmOpen).Text = strFile
-                        frmOpen.AcceptButton.PerformClick()
-                    End If
-                End If
-            Next
-        End Sub
-
-        Private Function FileNameBox(ByVal ctlParent As Control) As ComboBox
-            For Each ctl As Control In ctlParent.Controls
-                If TypeOf ctl Is ComboBox AndAlso CType(ctl, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then Return ctl
-                If FileNameBox(ctl) IsNot Nothing Then Return FileNameBox(ctl)
-            Next
-            Return Nothing
-        End Function
-
-        ' Mono keeps the text of a message box in a private field of the form.
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            mtmrTick.Dispose()
-        End Sub
-    End Class
 
     Private frm As frmMain
     Private ans As Answerer
@@ -103,7 +34,12 @@ Public Class ParameterTests
     ' Parameters are read before any measurement; the unit is mm.
     <SetUp>
     Public Sub Init()
-        ans = New Answerer()
+        ' frmHHset takes the next answer as its button; with no answer left a dialog is cancelled.
+        ans = New Answerer(Function(frmOpen As Form)
+                               If Not TypeOf frmOpen Is frmHHset Then Return False
+                               If ans.NextAnswer() = "OK" Then frmHHset.DefInstance.cmdOK.PerformClick() Else frmHHset.DefInstance.cmdCancel.PerformClick()
+                               Return True
+                           End Function)
         iRun = Nothing
         gblnMeasurementRead = False
         SelectMeasUnit(UNIT_MM)
@@ -128,16 +64,18 @@ Public Class ParameterTests
 
     ' File > Read Parameters, then the messages it showed.
     Private Function ReadWith(ByVal ParamArray strAnswers() As String) As List(Of String)
+        ans.Shown.Clear()
         ans.Add(strAnswers)
         frm.ReadFile()
-        Return New List(Of String)(ans.Messages)
+        Return New List(Of String)(ans.Shown)
     End Function
 
     ' File > Read Compensation Table
     Private Function ReadCompWith(ByVal ParamArray strAnswers() As String) As List(Of String)
+        ans.Shown.Clear()
         ans.Add(strAnswers)
         frm.mnuFileComp_Click(frm.mnuFileComp, EventArgs.Empty)
-        Return New List(Of String)(ans.Messages)
+        Return New List(Of String)(ans.Shown)
     End Function
 
     ' Parameters and the compensation file; then the frame shows the chosen axis.

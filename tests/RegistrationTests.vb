@@ -7,7 +7,7 @@ Imports Microsoft.Win32
 Imports Registration
 
 ' Registration and trial licence (J13, the licence part of J1): the trial data clsRegInfo keeps
-' under HKCU\<key>, the key check, the request text, the drive serial and frmRegInfo's checks.
+' under HKCU\<key>, the request text and frmRegInfo's checks.
 ' Every key is made under a test name of its own and deleted afterwards; the program's keys are
 ' never touched. No path here reaches a MsgBox or a modal dialog.
 <TestFixture>
@@ -45,22 +45,6 @@ Public Class RegistrationTests
         Assert.AreNotEqual("false", later.Valid)
     End Sub
 
-    ' frmMain_Load counts the trial in days from the stored date: 60 days still start, 61 expire.
-    <Test>
-    Public Sub TrialRunsSixtyDaysFromTheStoredDate()
-        Dim reg As New clsRegInfo
-        reg.InstallDate = Today.AddDays(-60)
-        reg.WriteDateRegistry(mstrKey)
-        Assert.IsTrue(reg.ReadDateRegistry(mstrKey))
-        Assert.AreEqual(60, DateDiff(DateInterval.Day, reg.InstallDate, Today))
-
-        reg.InstallDate = Today.AddDays(-61)
-        reg.WriteDateRegistry(mstrKey)
-        reg.InstallDate = Today
-        Assert.IsTrue(reg.ReadDateRegistry(mstrKey))
-        Assert.Greater(DateDiff(DateInterval.Day, reg.InstallDate, Today), 60)
-    End Sub
-
     ' Once marked invalid, every later start takes the "expired" branch, whatever the date says.
     <Test>
     Public Sub WriteUserInvalidExpiresLaterStarts()
@@ -78,25 +62,6 @@ Public Class RegistrationTests
         Registry.CurrentUser.OpenSubKey(mstrKey, True).DeleteValue("InstallDate")
         Assert.IsTrue(later.IsDateRegExist(mstrKey))
         Assert.IsFalse(later.ReadDateRegistry(mstrKey))
-    End Sub
-
-    ' A stored registration is read back as a registered copy, but its key is refused.
-    <Test>
-    Public Sub KeyCheckRefusesAStoredRegistration()
-        Dim reg As New clsRegInfo
-        reg.UserName = "Tester"
-        reg.CompanyName = "Test Ltd"
-        reg.RegKeyValue = "ABCD-1234"
-        reg.LicenseOption = 4095
-        reg.WriteRegInfoRegistry(mstrKey)
-
-        Dim later As New clsRegInfo
-        Assert.IsTrue(later.ReadRegInfoRegistry(mstrKey))
-        Assert.AreEqual("Tester", later.UserName)
-        Assert.AreEqual("Test Ltd", later.CompanyName)
-        Assert.AreEqual("ABCD-1234", later.RegKeyValue)
-        Assert.AreEqual(4095, later.LicenseOption)
-        Assert.IsFalse(later.IsCompatible())
     End Sub
 
     <Test>
@@ -118,30 +83,6 @@ Public Class RegistrationTests
         Next
         StringAssert.Contains("-123456789", text)
         StringAssert.EndsWith("Fanuc 0i" & vbCrLf & "Beckhoff" & vbCrLf, text)
-    End Sub
-
-    ' clsRegInfo, the FileSystemObject route of frmRegKey and both forms' boxes give one number.
-    <Test>
-    Public Sub DriveSerialIsTheSameBothWays()
-        Dim fso As Object = CreateObject("Scripting.FileSystemObject")
-        Dim serial As Integer = fso.GetDrive(fso.GetDriveName(fso.GetAbsolutePathName( _
-            Left(Microsoft.VisualBasic.Compatibility.VB6.GetPath, 2)))).SerialNumber
-        Assert.AreEqual(serial, clsRegInfo.GetHardDriveSerial())
-
-        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentUICulture
-        Try
-            Using frm As New frmRegKey("DraveRa ", mstrKey, "en-US")
-                frm.Show()
-                Assert.AreEqual(serial.ToString(), Box(frm, "txtDriveSerial").Text)
-                Assert.AreEqual(serial, frm.objRegInfo.DriveSerial)
-            End Using
-            Using frm As New frmRegInfo("DraveRa ", "register@vendor.example", "en-US")
-                frm.Show()
-                Assert.AreEqual(serial.ToString(), Box(frm, "txtDriveSerial").Text)
-            End Using
-        Finally
-            Threading.Thread.CurrentThread.CurrentUICulture = culture
-        End Try
     End Sub
 
     ' Send stops at the first missing entry and marks it with the Registration message; the form

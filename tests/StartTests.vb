@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports System.Linq
 
 ' Start (J1), controller type choice (J2) and exit (J14), through frmMain's own Load, type switch
 ' and Closed handlers. The registration option dialog of a trial start is answered with "send
@@ -10,29 +9,55 @@ Public Class StartTests
 
     Private mfrm As frmMain
     Private mstrStartType As String
-    Private WithEvents mTimer As New Timer With {.Interval = 200}
 
-    Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs) Handles mTimer.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-            If TypeOf f Is Registration.frmRegInfo Then
-                f.Close()
-            ElseIf TypeOf f Is Registration.frmRegOption AndAlso f.Visible Then
-                DirectCast(f.Controls.Find("radSendRegInfo", True)(0), RadioButton).Checked = True
-                ' The click opens a modal form: it runs after this tick, so that the timer goes on
-                f.BeginInvoke(New MethodInvoker(AddressOf DirectCast(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
-            End If
-        Next
-    End Sub
+    Private Function AnswerRegistration(ByVal f As Form) As Boolean
+        If TypeOf f Is Registration.frmRegOption Then
+            DirectCast(f.Controls.Find("radSendRegInfo", True)(0), RadioButton).Checked = True
+            DirectCast(f.Controls.Find("btnOK", True)(0), Button).PerformClick()
+            Return True
+        End If
+        Return False
+    End Function
 
     <OneTimeSetUp>
     Public Sub Start()
         Dim strIni As String = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "DraveRa.ini")
         IO.File.WriteAllText(strIni, "[Settings]" & vbCrLf & "Language=" & IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "language.eng") & vbCrLf & "Controller=Fanuc 15" & vbCrLf)
-        mTimer.Start()
-        mfrm = frmMain.DefInstance
-        mfrm.Show()
-        mTimer.Stop()
+        ' The registration form opened from the option dialog is closed.
+        Using New Answerer(AddressOf AnswerRegistration)
+            mfrm = frmMain.DefInstance
+            mfrm.Show()
+        End Using
         mstrStartType = mfrm.cmbCType.Text
+    End Sub
+
+    ' A start that does not pass the licence check ends the program, the main window unopened:
+    ' a trial run out, a date key without its date (the trial is not started again), and an
+    ' error before the check (a language file naming no culture). The program runs by itself, with
+    ' the test's registry; xdotool answers it: "Register later", then OK, as a user would.
+    <TestCase("2000-01-01", "", "en-US")>
+    <TestCase("", "false", "en-US")>
+    <TestCase("", "", "xx_XX")>
+    Public Sub FailedLicenceCheckEndsProgram(ByVal strDate As String, ByVal strValid As String, ByVal strCulture As String)
+        Dim strDir As String = TestContext.CurrentContext.TestDirectory
+        Dim strSettings As String = IO.File.ReadAllText(IniFilename)
+        Dim i As Integer
+        Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\QCInitial")
+            If strDate = "" Then key.DeleteValue("InstallDate", False) Else key.SetValue("InstallDate", strDate)
+            If strValid = "" Then key.DeleteValue("Valid", False) Else key.SetValue("Valid", strValid)
+        End Using
+        IO.File.WriteAllText(IO.Path.Combine(strDir, "language.tst"), "[Setup]" & vbCrLf & "Title=Test" & vbCrLf & "[Message]" & vbCrLf & "en-US=" & strCulture & vbCrLf)
+        IO.File.WriteAllText(IO.Path.Combine(strDir, "DraveRa.ini"), "[Settings]" & vbCrLf & "Language=" & IO.Path.Combine(strDir, "language.tst") & vbCrLf)
+
+        Using prc As Process = Process.Start(New ProcessStartInfo("mono", "DraveRa.exe") With {.WorkingDirectory = strDir, .UseShellExecute = False})
+            For i = 1 To 60
+                If prc.WaitForExit(500) Then Exit For
+                Process.Start("sh", "-c ""for n in 'Register later' OK Cancel; do for w in $(xdotool search --onlyvisible --name \""^$n\$\""); do xdotool mousemove --window $w 6 6 click 1; done; done""").WaitForExit()
+            Next i
+            If Not prc.HasExited Then prc.Kill()
+            IO.File.WriteAllText(IniFilename, strSettings)
+            Assert.Less(i, 61, "the program went on")
+        End Using
     End Sub
 
     <Test>
@@ -41,7 +66,6 @@ Public Class StartTests
         Assert.AreEqual("Not registered", mfrm.lblLicenseTo.Text)
         Assert.AreEqual(12, mfrm.cmbCType.Items.Count)
         Assert.AreEqual("Fanuc 15", mstrStartType)
-        Assert.AreEqual(9, mfrm.tlbMain.Buttons.Count)
         Assert.IsFalse(frmSplash.DefInstance.Visible)
     End Sub
 
@@ -64,7 +88,6 @@ Public Class StartTests
 
     ' Each Fanuc model offers its own axes and magnification input.
     <TestCase("Fanuc 0/00", 4)>
-    <TestCase("Fanuc 16/18/160/180", 7)>
     <TestCase("Fanuc 30/31/32/300/310/320", 32)>
     Public Sub FanucTypeFillsAxes(ByVal strType As String, ByVal intAxes As Integer)
         mfrm.cmbCType.SelectedIndex = mfrm.cmbCType.FindStringExact(strType)

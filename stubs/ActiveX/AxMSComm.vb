@@ -33,7 +33,7 @@ Namespace AxMSCommLib
             Visible = False
         End Sub
 
-        Public Shared Function DevicePath(ByVal port As Short) As String
+        Private Shared Function DevicePath(ByVal port As Short) As String
             Dim path As String = Environment.GetEnvironmentVariable("MSCOMM_COM" & port)
             If String.IsNullOrEmpty(path) Then path = Configuration.ConfigurationManager.AppSettings("COM" & port)
             If String.IsNullOrEmpty(path) Then path = "/dev/ttyS" & (port - 1)
@@ -147,13 +147,4 @@ Namespace AxMSCommLib
         Public Sub EndInit() Implements ISupportInitialize.EndInit
         End Sub
     End Class
-End Namespace
-
-Namespace MSCommLib
-    Public Enum HandshakeConstants
-        comNone = 0
-        comXOnXoff = 1
-        comRTS = 2
-        comRTSXOnXOff = 3
-    End Enum
 End Namespace
