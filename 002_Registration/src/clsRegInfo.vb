@@ -88,14 +88,7 @@ Public Class clsRegInfo
 
     ''' <summary>Stores InstallDate. False if the registry cannot be written.</summary>
     Public Function WriteDateRegistry(ByVal keyName As String) As Boolean
-        Try
-            Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey(keyName)
-            key.SetValue("InstallDate", InstallDate.ToString(DateFormat, CultureInfo.InvariantCulture))
-            key.Close()
-            Return True
-        Catch
-            Return False
-        End Try
+        Return WriteValue(keyName, "InstallDate", InstallDate.ToString(DateFormat, CultureInfo.InvariantCulture))
     End Function
 
     ''' <summary>Loads InstallDate and Valid. False if no readable install date is stored.</summary>
@@ -110,9 +103,13 @@ Public Class clsRegInfo
 
     ''' <summary>Marks the evaluation as run out: later ReadDateRegistry calls give Valid = "false".</summary>
     Public Function WriteUserInvalid(ByVal keyName As String) As Boolean
+        Return WriteValue(keyName, "Valid", "false")
+    End Function
+
+    Private Shared Function WriteValue(ByVal keyName As String, ByVal valueName As String, ByVal value As String) As Boolean
         Try
             Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey(keyName)
-            key.SetValue("Valid", "false")
+            key.SetValue(valueName, value)
             key.Close()
             Return True
         Catch
