@@ -92,20 +92,22 @@ Module BeckhoffModule
                 sngArrIncTarget(counter) = sngArrIncTarget(counter) - dblRefPointValue
             End If
         Next
-        ' The old table is sorted into lists by its own direction mode, not by blnBidirection.
-        ' Only the lists of that mode are filled and the others stay empty. After Clear the loop
-        ' runs zero times.
+        ' The old table is sorted into all lists, whatever its own direction mode, so either mode
+        ' of blnBidirection finds its lists filled. After Clear the loop runs zero times.
         For counter = 1 To BeckhoffOldCompensation.sngTarget.Length - 1
+            alPositiveTarget.Add(BeckhoffOldCompensation.sngTarget(counter))
+            alNegativeTarget.Add(BeckhoffOldCompensation.sngTarget(counter))
+            alOneWayTarget.Add(BeckhoffOldCompensation.sngTarget(counter))
+            alPositiveComp.Add(BeckhoffOldCompensation.sngCompPositive(counter))
             If BeckhoffOldCompensation.blnBidirection Then
-                alPositiveTarget.Add(BeckhoffOldCompensation.sngTarget(counter))
-                alNegativeTarget.Add(BeckhoffOldCompensation.sngTarget(counter))
-                alPositiveComp.Add(BeckhoffOldCompensation.sngCompPositive(counter))
                 alNegativeComp.Add(BeckhoffOldCompensation.sngCompNegative(counter))
-            Else
-                alOneWayTarget.Add(BeckhoffOldCompensation.sngTarget(counter))
                 ' A one-way list gets the mean of both directions, e.g. 0.004 and 0.002 give
                 ' 0.003.
                 alOneWayComp.Add((BeckhoffOldCompensation.sngCompPositive(counter) + BeckhoffOldCompensation.sngCompNegative(counter)) / 2)
+            Else
+                ' A one-way old table has only the positive column, used for every direction.
+                alNegativeComp.Add(BeckhoffOldCompensation.sngCompPositive(counter))
+                alOneWayComp.Add(BeckhoffOldCompensation.sngCompPositive(counter))
             End If
         Next
         'calculate the positive stroke compensation(without first two rows)
@@ -365,12 +367,13 @@ Module BeckhoffModule
         Dim sngStep As Single
         Dim sngStart As Single
         Dim blnNonZeroInterval As Boolean
+        Dim reader As IO.StreamReader = Nothing
         Try
             BeckhoffOldCompensation.Clear()
             blnCorrect = False
             intCounter = 0
             blnNonZeroInterval = False
-            Dim reader As IO.StreamReader = New IO.StreamReader(strFileName)
+            reader = New IO.StreamReader(strFileName)
             Dim strLine As String
             strLine = reader.ReadLine
             Do
@@ -461,6 +464,10 @@ Module BeckhoffModule
         Catch ex As Exception
             MsgBox(ex.ToString(), MsgBoxStyle.Critical, "Error")
             blnCorrect = False
+        Finally
+            If reader IsNot Nothing Then
+                reader.Close()
+            End If
         End Try
         Return blnCorrect
     End Function
