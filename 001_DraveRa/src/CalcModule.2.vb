@@ -118,7 +118,7 @@ Partial Module CalcModule
                 s = (-Int(-tmpF / fDatum))  ' this is a ceiling function, saves us from rounding errors
 
                 'Stop when past the end of both the old and the new table
-                If s >= TNCtable(Actuator).Count And mPnt > CompTmp.Count Then Exit Do
+                If s >= TNCtable(Actuator).Count And mPnt >= CompTmp.Count Then Exit Do
 
                 'For active axes only
                 For iP = 1 To 9
@@ -276,7 +276,8 @@ Partial Module CalcModule
 
         ' Accepts either ',' or '.' as the decimal separator. Parsing stops at the first character
         ' outside '+' to '9' (43 to 57), and the fraction is taken from the digits between the
-        ' separator and that character. Example: "-3,25mm" gives -(3 + 25/100) = -3.25.
+        ' separator and that character or the end of the string. Example: "-3,25mm" and "-3,25"
+        ' both give -(3 + 25/100) = -3.25.
         Str_Renamed = VB.LTrim(Str_Renamed)
         Dim C As Integer
         Dim fInt As Double
@@ -303,6 +304,13 @@ Partial Module CalcModule
                 Exit For
             End If
         Next C
+        If C > Len(Str_Renamed) Then
+            If I Then
+                fDec = Val(Mid(Str_Renamed, I)) / (10 ^ (C - I))
+            Else
+                fInt = Val(Str_Renamed)
+            End If
+        End If
         CvTNC = iSign * (Math.Abs(fInt) + fDec)
     End Function
 
@@ -560,6 +568,7 @@ Partial Module CalcModule
         FileClose(P)
 
         'If the runs are interleaved, reorder the points so that each run is contiguous
+        If UBound(iRun) < 2 Then Exit Function
         If iRun(1) <> iRun(2) Then
             ' Interleaved input holds all runs for position 1, then all runs for position 2, and
             ' so on. This regroups it run by run. It relies on the last record having the highest
