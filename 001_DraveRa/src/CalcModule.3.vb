@@ -208,8 +208,8 @@ Partial Module CalcModule
         Next iLoop1
 
         ' Limits are checked only after the table is built; on failure txtComp and the labels keep
-        ' their previous content. 128 matches the 128 parameter slots per axis.
-        If iEndpoint > 128 Then
+        ' their previous content. Entries 0 to iEndpoint must fit the 128 parameter slots per axis.
+        If iEndpoint > 127 Then
             MsgBox(IniLanguage.GetMessage("Maximum number of compensation points for current axis exceeded 128."))
             Exit Sub
         ElseIf iMaxComp > 7 Then
