@@ -602,6 +602,7 @@ ErrorHandler:
         Exit Function
 
 ErrorHandler:
+        If objStreamReader IsNot Nothing Then objStreamReader.Close()
 
         MsgBox(IniLanguage.GetMessage("DraveRa cannot recognize the format of the measurement file. Please send the measurement file to support@sydalor.fi for help."))
         ReadKeysightE1733A1 = -1
