@@ -68,7 +68,7 @@ Partial Module CalcModule
 				End If
 			End If
 			alines.Add(strString)
-		Loop Until strString = Nothing
+		Loop Until strString Is Nothing
 		fs.Close()
 		' The halving waits until the whole header is read, because ForwardOnly may come after
 		' NumRuns.
@@ -127,6 +127,7 @@ Partial Module CalcModule
 		FixUnitChoice(0)
 		Return 0
 FileFormatError:
+		If fs IsNot Nothing Then fs.Close()
 		MsgBox(IniLanguage.GetMessage("DraveRa cannot recognize the format of the measurement file. Please send the " & "measurement file to support@vendor.example for help."))
 		Return -1
 	End Function
@@ -265,6 +266,7 @@ FileFormatError:
 
 FileFormatError:
 
+		If fs IsNot Nothing Then fs.Close()
 		MsgBox(IniLanguage.GetMessage("DraveRa cannot recognize the format of the measurement file. Please send the " & "measurement file to support@vendor.example for help."))
 		Return -1
 	End Function
@@ -433,14 +435,14 @@ FileFormatError:
 					ArrayValue_Y = ParseRenishawCarto(strString.Substring(19).Trim(New [Char]() {"("c, ")"c, CType(" ", Char)}), blnInch)
 				ElseIf blnMeasurementStart Then
 					If strString = "" Then Exit For
-					BlueDiamond(ValueCount) = (Convert.ToDouble(strString) * ArrayValue_X)
+					BlueDiamond(ValueCount) = (Convert.ToDouble(strString, System.Globalization.CultureInfo.InvariantCulture) * ArrayValue_X)
 					ValueCount = ValueCount + 1
 					If ValueCount > intLength Then
 						blnMeasurementStart = False
 					End If
 				ElseIf blnCompDataStart Then
 					If strString = "" Then Exit For  ' End of first table reached, compensations start
-					RedFrogs(ValueCount) = (Convert.ToDouble(strString) * ArrayValue_Y)
+					RedFrogs(ValueCount) = (Convert.ToDouble(strString, System.Globalization.CultureInfo.InvariantCulture) * ArrayValue_Y)
 					ValueCount = ValueCount + 1
 					If ValueCount > intLength Then
 						Exit For
@@ -498,6 +500,7 @@ FileFormatError:
 		End If
 		Return 0
 FileFormatError:
+		If fs IsNot Nothing Then fs.Close()
 		MsgBox(IniLanguage.GetMessage("DraveRa cannot recognize the format of the measurement file. Please send the " & "measurement file to support@vendor.example for help."))
 		Return -1
 	End Function
@@ -525,8 +528,9 @@ FileFormatError:
 		fs = New StreamReader(strFileName)
 		Do
 			strString = fs.ReadLine
-			alines.Add(strString)
-		Loop Until strString = Nothing
+			' Blank lines are passed over.
+			If strString Is Nothing OrElse strString.Trim.Length <> 0 Then alines.Add(strString)
+		Loop Until strString Is Nothing
 		fs.Close()
 
 		colCount = 0
@@ -742,9 +746,14 @@ ErrHandler:
 
 		' Fix truncates toward zero, so the sign comes from numValue and the digits from absolute
 		' parts. With 3 digits, -12.3456 gives "-12" and 346 after TNC.Comma. 0.05 gives fraction
-		' 50, written as 050. A zero fraction drops the separator: 5.0 gives "+5".
+		' 50, written as 050. A zero fraction drops the separator: 5.0 gives "+5". A fraction that
+		' rounds to a whole unit is carried: 2.99996 with 4 digits gives "+3".
 		IntPart = Fix(numValue)
 		DecimalPart = Int(System.Math.Abs(numValue - IntPart) * 10 ^ Digits + 0.5)
+		If DecimalPart >= 10 ^ Digits Then
+			DecimalPart = DecimalPart - 10 ^ Digits
+			IntPart = IntPart + System.Math.Sign(numValue)
+		End If
 		If numValue < 0 Then PartSeparator = "-" Else PartSeparator = "+"
 		PartSeparator = PartSeparator & System.Math.Abs(IntPart)
 		If DecimalPart > 0 Then PartSeparator = PartSeparator & TNC.Comma _
