@@ -153,7 +153,7 @@ Partial Module CalcModule
 		' 2 with resolution 0.001 gives w = 0.002 and mi = 1000.
 		w = CShort(frmMain.DefInstance.txtCompAccr.Text) * String2Double(frmMain.DefInstance.txtCompResol.Text) 'tolerance
 		e1 = 0.5
-		mi = Int(1 / CSng(frmMain.DefInstance.txtCompResol.Text) + 0.5)
+		mi = Int(1 / String2Double(frmMain.DefInstance.txtCompResol.Text) + 0.5)
 
 		'min. point distance Siemens: 
 		For f1 = 2 To UBound(fM1)
