@@ -188,14 +188,14 @@ Public Class DDEClass
                 ' sizes the buffer for the second call.
                 iLong = DdeGetData(hData, Nothing, 0, 0)
                 If iLong > 0 Then
-                    ' The buffer is MAGIC_NUMBER characters shorter than the reported size, so
-                    ' only that many bytes are copied. For example, 10 bytes of data give a
-                    ' 7-character buffer.
-                    sBuff = Space(iLong - MAGIC_NUMBER)
+                    ' The buffer matches the reported size, so all of the data is copied. For
+                    ' example, 10 bytes of data give a 10-character buffer.
+                    sBuff = Space(iLong)
                     iLong = DdeGetData(hData, sBuff, Len(sBuff), 0)
                     'Response in msValue
                     msValue = sBuff
                 End If
+                Return DDE_FACK
             Case XTYP_ADVSTART, XTYP_ADVSTOP
             Case XTYP_CONNECT, XTYP_CONNECT_CONFIRM, XTYP_DISCONNECT
             Case XTYP_ERROR, XTYP_EXECUTE, XTYP_MASK, XTYP_MONITOR, XTYP_POKE
@@ -209,7 +209,7 @@ Public Class DDEClass
             Case XTYP_REQUEST, XTYP_SHIFT, XTYP_UNREGISTER, XTYP_WILDCONNECT, XTYP_XACT_COMPLETE
         End Select
 
-        ' Every transaction type gets 0 back, whether or not it was handled above.
+        ' Every other transaction type gets 0 back, whether or not it was handled above.
         Return DMLERR_NO_ERROR
 
     End Function
@@ -229,7 +229,7 @@ Public Class DDEClass
                 ' An execute carries no item, so the item handle is zero and the format is 0. The
                 ' call is synchronous with a 2000 ms timeout, and a nonzero result means the
                 ' server accepted the command.
-                lResult = DdeClientTransaction(msValue, Len(msValue), mhDDEConv, IntPtr.Zero, 0, XTYP_EXECUTE, 2000, 0)
+                lResult = DdeClientTransaction(msValue, Len(msValue) + 1, mhDDEConv, IntPtr.Zero, 0, XTYP_EXECUTE, 2000, 0)
                 If Not lResult.Equals(IntPtr.Zero) Then
                     bOK = True
                 Else
