@@ -247,7 +247,7 @@ Module F0i
                 ' raises an error and ends the whole read.
                 intCompensationPointNumber = Convert.ToInt32(strFileLine.Substring(1, 5), System.Globalization.CultureInfo.InvariantCulture)
                 'set minimum und maximum value
-                If intCompensationPointNumber >= 10000 And intCompensationPointNumber <= 13071 Then
+                If intCompensationPointNumber >= 10000 And intCompensationPointNumber <= 10000 + UBound(F0iCompensation) Then
                     Dim strCompensation As String = ReadFanuc0iParameter(strFileLine, 0, -1)
                     intCompensationPointNumber -= 10000
                     F0iCompensation(intCompensationPointNumber) = Convert.ToInt16(strCompensation, System.Globalization.CultureInfo.InvariantCulture)
@@ -259,6 +259,7 @@ Module F0i
         objReader.Close()
         Exit Function
 ErrOpenOutFile:
+        If objReader IsNot Nothing Then objReader.Close()
         MsgBox(IniLanguage.GetMessage("Error while reading the file"))
         ReadCompensationFileF0i = False
     End Function
@@ -400,6 +401,7 @@ ErrOpenOutFile:
         Exit Function
 
 ErrOpenOutFile:
+        If objReader IsNot Nothing Then objReader.Close()
         MsgBox(IniLanguage.GetMessage("Error while reading the parameter file"))
         ReadParameterFileF0i = False
     End Function
