@@ -586,10 +586,10 @@ Module F30
                     sw.WriteLine(Convert.ToString(alF30ParameterFile(ll)))
                 Next
                 sw.Close()
+                MsgBox(GetMessage("Parameter changes have been saved to parameter file successfully.  You need to read in this parameter file next time you use DraveRa to make pitch error compensation. Please notice that you should not upload this parameter file to your machine."), MsgBoxStyle.Information, Nothing)
             End If
 
         End With
-        MsgBox(GetMessage("Parameter changes have been saved to parameter file successfully.  You need to read in this parameter file next time you use DraveRa to make pitch error compensation. Please notice that you should not upload this parameter file to your machine."), MsgBoxStyle.Information, Nothing)
 
     End Sub
 
@@ -815,6 +815,7 @@ Module F30
         Next
         Return blnOK
 err_pro:
+        If Not sTarget Is Nothing Then sTarget.Close()
         MsgBox(GetMessage("Error in reading Fanuc 30 parameter file"))
         Return False
     End Function
@@ -840,8 +841,9 @@ err_pro:
         blnOK = False
         intNumber = 0
         sTarget = New StreamReader(strFileName)
+        Try
         lsInputLine = sTarget.ReadLine
-        Do
+        Do While Not lsInputLine Is Nothing
             intN1 = lsInputLine.IndexOf("N1")
             intN2 = lsInputLine.IndexOf("N2")
             intQ0 = lsInputLine.IndexOf("Q0")
@@ -873,8 +875,10 @@ err_pro:
                 End If
             End If
             lsInputLine = sTarget.ReadLine
-        Loop Until lsInputLine Is Nothing
-        sTarget.Close()
+        Loop
+        Finally
+            sTarget.Close()
+        End Try
         Return blnOK
     End Function
     ''' <summary>
