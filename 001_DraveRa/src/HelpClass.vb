@@ -3,6 +3,7 @@ Option Strict On
 
 
 Imports Microsoft.Win32
+Imports System.Diagnostics
 
 'The help file is the .pdf in the same directory with the same basename as the .exe
 Public Class HelpClass
@@ -39,7 +40,7 @@ Public Class HelpClass
             FileSuffix = LCase(Microsoft.VisualBasic.Right(Me.HelpNamespace, 3))
             If FileSuffix = "chm" Then
                 Help.ShowHelp(oParent, Me.HelpNamespace, MyBase.GetHelpKeyword(oParent))
-                bRtn = (lErrNum <> 0)
+                bRtn = (lErrNum = 0)
             ElseIf FileSuffix = "pdf" Then
                 bRtn = ShowPDF(Me.HelpNamespace, MyBase.GetHelpKeyword(oParent))
             Else
@@ -81,8 +82,13 @@ Public Class HelpClass
 
                 strCmd = "[DocOpen(" & q & strPDFfile & q & _
                             ")]"
-                ' Tried up to 10 times with no pause, because the viewer started just before may
+                ' Tried up to 10 times after the viewer started just before is idle, because it may
                 ' not yet accept DDE commands.
+                Try
+                    Process.GetProcessById(CInt(procID)).WaitForInputIdle(10000)
+                Catch exArg As ArgumentException
+                Catch exOp As InvalidOperationException
+                End Try
                 Do
                     If .Execute(strCmd) Then
                         ' If there is no key to jump to, then we are done!
