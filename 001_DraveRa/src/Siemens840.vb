@@ -314,6 +314,7 @@ Module Siemens840
         ' Two passes, because the table can only be sized once STEP, MIN and MAX are known, while
         ' value lines may appear anywhere.
         s = New IO.StreamReader(strFileName)
+        Try
         strLineString = s.ReadLine()
         Do
             If strLineString.StartsWith("$AA_ENC_COMP_STEP") Then
@@ -344,9 +345,12 @@ Module Siemens840
             End If
             strLineString = s.ReadLine()
         Loop Until strLineString Is Nothing
-        s.Close()
+        Finally
+            s.Close()
+        End Try
 
         s = New IO.StreamReader(strFileName)
+        Try
         strLineString = s.ReadLine()
         Dim shtCompIndex As Integer
         Do
@@ -365,7 +369,9 @@ Module Siemens840
             End If
             strLineString = s.ReadLine()
         Loop Until strLineString Is Nothing
-        s.Close()
+        Finally
+            s.Close()
+        End Try
         'correct modulo
         If S840DOldCompensation.blnModulo Then
             'REF for zero.
