@@ -68,6 +68,7 @@ Partial Friend Class frmAbout
         ' Keeps the aspect ratio at the box height; a 400x200 image in the 85-pixel box becomes
         ' 170x85.
         Me.imgLogo.Image = pict.GetThumbnailImage(CInt((pict.Width * Me.imgLogo.Height) / pict.Height), Me.imgLogo.Height, callb, IntPtr.Zero)
+        pict.Dispose()
 
     End Sub
 	
@@ -117,7 +118,7 @@ SysInfoErr:
         Dim KeyValSize As Integer
         ' Size Of Registry Key Variable
         ' Retrieve The Entry From The Registry Open Registry Key
-        rc = RegOpenKeyEx(KeyRoot, KeyName, 0, KEY_ALL_ACCESS, hKey)
+        rc = RegOpenKeyEx(KeyRoot, KeyName, 0, KEY_QUERY_VALUE, hKey)
         ' Open The KeyName
         If (rc <> ERROR_SUCCESS) Then GoTo GetKeyError
         ' Handle Error...
@@ -150,7 +151,7 @@ SysInfoErr:
                 ' Double Word Registry Key Data Type
                 For i = Len(tmpVal) To 1 Step -1
                     ' Convert Each Bit
-                    KeyVal = KeyVal & Hex(Asc(Mid(tmpVal, i, 1)))
+                    KeyVal = KeyVal & VB.Right("0" & Hex(Asc(Mid(tmpVal, i, 1))), 2)
                     ' Build Value Char. By Char.
                 Next
                 ' The bytes were read last to first because a DWORD is stored low byte first; the
