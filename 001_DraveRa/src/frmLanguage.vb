@@ -43,6 +43,12 @@ Friend Class frmLanguage
             End If
         Next nI
 
+        ' With no row chosen, the stored language is kept.
+        If strValue = "" Then
+            Me.Close()
+            Exit Sub
+        End If
+
         nI = WriteIni("Settings", "Language", strValue, IniFilename)
 
         ' With no language set yet, the new choice is read back at once. Otherwise it applies only
