@@ -8,7 +8,7 @@ Partial Friend Class frmMain
     ''' Receives a block from the controller into a temporary file and copies it to fName only after
     ''' the closing commands. Returns True only when the whole sequence, including the final S0000
     ''' command, finishes. Cancel and NACK leave through Ausgang. A timeout during the opening
-    ''' commands leaves through Exit Function.
+    ''' commands also leaves through Ausgang.
     ''' </summary>
     Private Function mfAutoReceiveH2(ByRef fName As String, ByRef intComType As GENERAL.AutoTransType) As Boolean
 		Dim startTime As Integer
@@ -138,7 +138,7 @@ Partial Friend Class frmMain
                                 ShowMsg(116)
                                 Comm1.PortOpen = False
                                 Me.Cursor = System.Windows.Forms.Cursors.Default
-                                Exit Function
+                                GoTo Ausgang
                             End If
                             'Read it from buffer
                             Comm1.InputLen = 0
@@ -204,9 +204,10 @@ Partial Friend Class frmMain
                         End If
 
                         Comm1.Output = stmp
+                        suche = ""
                         startTime = CInt(Microsoft.VisualBasic.DateAndTime.Timer)
                         Do Until suche = ACK
-                            If GENERAL.CancelIT Then Exit Do
+                            If GENERAL.CancelIT Then GoTo Ausgang
                             If suche = NACK Then
                                 MsgBox("Command not recognized!", MsgBoxStyle.Critical)
                                 GoTo Ausgang
@@ -237,12 +238,13 @@ Partial Friend Class frmMain
                 End If
 
 
-                'Now enable send
+                'Now enable send. S0000 resets the unit, which gives no answer (as after the first
+                ' command); suche still holds the ACK of S0002, so the wait below ends at once.
                 stmp = Chr(27) & "S0000" & Chr(13)
                 Comm1.Output = stmp
                 startTime = CInt(Microsoft.VisualBasic.DateAndTime.Timer)
 				Do Until suche = ACK
-                    If GENERAL.CancelIT Then Exit Do
+                    If GENERAL.CancelIT Then GoTo Ausgang
                     If suche = NACK Then
                         MsgBox(IniLanguage.GetMessage("Command not recognized!"), MsgBoxStyle.Critical)
                         GoTo Ausgang
@@ -469,6 +471,8 @@ Ausgang2:
                         stmp = Chr(27) & "S0000" & Chr(13)
                     End If
                     Comm1.Output = stmp
+                    ' S0000 resets the unit, which gives no answer, so its wait ends on the ACK of S0002.
+                    If x < 3 Then suche = ""
                     startTime = CInt(Microsoft.VisualBasic.DateAndTime.Timer)
                     Do Until suche = ACK
                         If GENERAL.CancelAutoSend Then GoTo Ausgang
@@ -492,7 +496,7 @@ Ausgang2:
 
                 MessageWindow.Hide()
                 MsgBox(IniLanguage.GetMessage("Sending file completed."), MsgBoxStyle.Information)
-                ' This is set only after all closing commands have been acknowledged.
+                ' This is set only after T0100 and S0002 have been acknowledged and S0000 sent.
                 mfAutoSendH2 = True
             End If
         End If
