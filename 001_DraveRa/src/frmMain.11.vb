@@ -210,6 +210,7 @@ mTemp:
                             Command = Chr(27) & "S" & "0002" & vbCr
                         End If
                         Comm1.Output = Command
+                        sAnsw = ""
                         dStart = VB.DateAndTime.Timer
                         Do Until sAnsw = Chr(6)
                             If CancelIT = True Then
@@ -234,6 +235,7 @@ mTemp:
                 Else
                     GoTo closeFile
                 End If
+                ' S0000 resets the unit, which gives no answer; sAnsw still holds the ACK of S0002.
                 Command = Chr(27) & "S" & "0000" & vbCr
                 Comm1.Output = Command
                 dStart = VB.DateAndTime.Timer
@@ -285,8 +287,8 @@ Err_Renamed:
     End Function
 
 ''' <summary>
-''' Sends fName line by line after the same command handshake. Returns True only when the closing
-''' commands are acknowledged.
+''' Sends fName line by line after the same command handshake. Returns True only when T0129 and
+''' S0002 are acknowledged and S0000 is sent.
 ''' </summary>
 Private Function mfAutoSendH7(ByRef fName As String, ByRef intComType As AutoTransType) As Boolean
     On Error GoTo Err_Renamed
@@ -403,7 +405,7 @@ Private Function mfAutoSendH7(ByRef fName As String, ByRef intComType As AutoTra
                             ShowMsg(nText)
                             Comm1.PortOpen = False
                             Me.Cursor = System.Windows.Forms.Cursors.Default
-                            Exit Function
+                            GoTo closeFile
                         End If
                         Comm1.InputLen = 0
                         sAnsw = Comm1.Input
@@ -446,6 +448,8 @@ Private Function mfAutoSendH7(ByRef fName As String, ByRef intComType As AutoTra
                     Command = Chr(27) & "S" & "0000" & vbCr
                 End If
                 Comm1.Output = Command
+                ' S0000 resets the unit, which gives no answer, so its wait ends on the ACK of S0002.
+                If i < 3 Then sAnsw = ""
                 dStart = VB.DateAndTime.Timer
                 Do Until sAnsw = Chr(6)
                     If CancelAutoSend = True Then GoTo closeFile
@@ -459,7 +463,7 @@ Private Function mfAutoSendH7(ByRef fName As String, ByRef intComType As AutoTra
                         ShowMsg(nText)
                         Comm1.PortOpen = False
                         Me.Cursor = System.Windows.Forms.Cursors.Default
-                        Exit Function
+                        GoTo closeFile
                     End If
                     Comm1.InputLen = 0
                     sAnsw = Comm1.Input
