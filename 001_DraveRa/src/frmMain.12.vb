@@ -487,12 +487,22 @@ H2Err:
         End If
         If Not IsNumeric(txtOffsetFanucNegative.Text) Then
             MsgBox(IniLanguage.GetMessage("Check input values!"))
-            txtOffSetFanuc.Focus()
+            txtOffsetFanucNegative.Focus()
             Exit Function
         End If
 
-        Dim shtFanucOffsetPositive As Short = Convert.ToInt16(txtOffSetFanuc.Text)                  'U11 from string to short for comparison
-        Dim shtFanucOffsetNegative As Short = Convert.ToInt16(txtOffsetFanucNegative.Text)                                                  'U11
+        Dim shtFanucOffsetPositive As Short                  'U11 from string to short for comparison
+        Dim shtFanucOffsetNegative As Short                                                  'U11
+        If Not Short.TryParse(txtOffSetFanuc.Text, shtFanucOffsetPositive) Then
+            MsgBox(IniLanguage.GetMessage("Value not in valid area!"))
+            txtOffSetFanuc.Focus()
+            Exit Function
+        End If
+        If Not Short.TryParse(txtOffsetFanucNegative.Text, shtFanucOffsetNegative) Then
+            MsgBox(IniLanguage.GetMessage("Value not in valid area!"))
+            txtOffsetFanucNegative.Focus()
+            Exit Function
+        End If
         If cmbCType.Text = "Fanuc 30/31/32/300/310/320" Then 'if Fanuc F30
             Dim shtMaxRange As Short
             If chkBothDirection.Checked Then    'if 2 directions, must be two valid ranges (default and extended)
@@ -622,7 +632,7 @@ H2Err:
             ' follows the positive one at 3000 apart. For example, 120 gives 3120 and 3120 gives
             ' 120, which keeps both values in the two ranges ValidateFanucInput accepts. The axis
             ' text is 1-based and F30Par is indexed from 0.
-            If Not gblnMachineParameterRead Or (gblnMachineParameterRead And Not F30Par(Convert.ToInt16(cmbFanucAx.Text) - 1).blnBidirection) Then 'non-bidirectional compensation vs setting machine par.
+            If Not gblnMachineParameterRead OrElse (gblnMachineParameterRead AndAlso Not F30Par(Convert.ToInt16(cmbFanucAx.Text) - 1).blnBidirection) Then 'non-bidirectional compensation vs setting machine par.
                 If IsNumeric(txtOffSetFanuc.Text) Then
                     Dim shtOffset As Short = Convert.ToInt16(txtOffSetFanuc.Text)
                     If shtOffset >= 3000 Then
