@@ -162,6 +162,7 @@ Partial Friend Class frmMain
                 Else
                     chkModulo840D.Checked = False
                     txtModuloLength840D.Text = "0"
+                    msngModuloLength840DKeep = 0
                 End If
                 ' Define some check boxes with default values.
                 ' ============================================
@@ -280,9 +281,8 @@ Partial Friend Class frmMain
             ' The modulo length must be a whole number of intervals, within 0.001. For example,
             ' 360 / 0.5 = 720 passes, while 360 / 0.7 = 514.29 is rejected.
             vntRatio = String2Double(txtModuloLength840D.Text) / String2Double(txtInterval840D.Text)
-            ' Convert.ToInt16 rounds to the nearest integer. Ratios outside the Int16 range make
-            ' it throw.
-            If Abs(vntRatio - String2Double(Convert.ToInt16(vntRatio, CultureInfo.InvariantCulture))) > 0.001 Then
+            ' Round returns the nearest whole number for ratios of any size.
+            If Abs(vntRatio - Round(CDbl(vntRatio))) > 0.001 Then
                 MessageBox.Show(IniLanguage.GetMessage("Modulo length must be an integer times of interval. Please check your input values!"), "DraveRa", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                 txtInterval840D.Focus()
                 Return False
