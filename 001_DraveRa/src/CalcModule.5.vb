@@ -619,8 +619,8 @@ FileFormatError:
 	End Function
 
 	''' <summary>
-	''' All points and both datum fields are scaled unconditionally, so toUnit must be the opposite
-	''' of the current unit. Any value other than UNIT_MM means inch.
+	''' All points are scaled unconditionally, so toUnit must be the opposite of the current unit;
+	''' the interval lists then fill the datum fields anew. Any value other than UNIT_MM means inch.
 	''' </summary>
 	Public Sub ChangeMeasUnit(ByRef toUnit As String)
 		' Change unit settings
@@ -670,7 +670,6 @@ FileFormatError:
 			frmMain.DefInstance.UpdateHNDIntervalList()
 
 			frmMain.DefInstance.txtRefPointValue.Text = VB6.Format(String2Double(frmMain.DefInstance.txtRefPointValue.Text) * k, Bfmt)
-			frmMain.DefInstance.txtH7Datum.Text = VB6.Format(String2Double(frmMain.DefInstance.txtH7Datum.Text) * k, Bfmt)
 
 		End If
 

@@ -63,6 +63,8 @@ Partial Friend Class frmMain
         Dim CMAPath As String
         Dim AllMessage As String
         Dim TableCounter As Short
+        Dim ifile As Short
+        Dim Fileix As Short
 
         Try
             CMDialog1.DialogTitle = IniLanguage.GetMessage("Select Heidenhain configuration file to open")
@@ -87,7 +89,6 @@ Partial Friend Class frmMain
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 
             ' Input line from Heidenhain configuration file and store in the string array
-            Dim ifile As Short
             ifile = FreeFile()
             FileOpen(ifile, filename, OpenMode.Input)
             Dim Heading As String
@@ -105,6 +106,7 @@ Partial Friend Class frmMain
                 ConfigTable = ConfigTable + 1
             Loop
             FileClose(ifile)
+            ifile = 0
             'Check for new set
             AllMessage = AllMessage & vbCr & " > " & CStr(ConfigTable) & "     " & IniLanguage.GetMessage("New compensation set")
             Select Case ConfigTable
@@ -119,8 +121,8 @@ Partial Friend Class frmMain
                             frmHHset.DefInstance.Close()
                             Exit Sub
                         Case -1 ' New selected
-                            ' A new set takes the index one past the existing sets. Because
-                            ' CurrConfig is then not below ConfigCount, no existing table files
+                            ' A new set takes the index one past the existing sets. Its table
+                            ' slots hold no file names, so no existing table files
                             ' are read for it.
                             TNC.CurrConfig = ConfigTable
                         Case Else
@@ -157,7 +159,7 @@ Partial Friend Class frmMain
             Dim Len_Renamed As Integer
 
             ' Get axis numbers and check the inuse flags
-            If TNC.CurrConfig < TNC.ConfigCount Then
+            If TNC.ConfigCount > 0 Then
                 ' Get axis numbers and check the inuse flags
                 Len_Renamed = 7
                 Dim index As Short
@@ -196,7 +198,6 @@ Partial Friend Class frmMain
             CMAPath = GetPath(CMDialog1.FileName)
             AllMessage = ""
             Dim Table As Short
-            Dim Fileix As Short
             For Table = 1 To 9
                 If Not (TNC.TableFile(TNC.CurrConfig, Table) = "") Then
                     If Not (VB.Dir(CMAPath & TNC.TableFile(TNC.CurrConfig, Table)) = "") Then
@@ -248,6 +249,7 @@ Partial Friend Class frmMain
                         TNCtable(Table).Count = countIndex2
 
                         FileClose(Fileix)
+                        Fileix = 0
                     Else
                         AllMessage = AllMessage & vbCr & IniLanguage.GetMessage("Compensation file") & " " & TNC.TableFile(TNC.CurrConfig, Table) & " " & IniLanguage.GetMessage("was not found.")
                     End If
@@ -281,6 +283,8 @@ Partial Friend Class frmMain
             cmbHHtnc_SelectedIndexChanged(cmbHHtnc, New System.EventArgs())
             Exit Sub
         Catch ex As System.Exception
+            If ifile <> 0 Then FileClose(ifile)
+            If Fileix <> 0 Then FileClose(Fileix)
             ' Error 32755 is the dialog cancel. It is swallowed; every other error is shown.
             If ex.HelpLink Is Nothing Then
                 MsgBox(ex.ToString(), Microsoft.VisualBasic.MsgBoxStyle.Critical, "Error")
@@ -376,7 +380,7 @@ cmbInterval_ErrorHandler:
 			If fTargetValue(i) > Maxval Then Maxval = CSng(fTargetValue(i))
 		Next i
 		cmbHHinterval.Items.Clear()
-		If UBound(iRun) > 0 Then
+		If UBound(iRun) > 0 AndAlso Maxval > Minval Then
 			' Picks the smallest power-of-two interval, in units of 0.0001, that splits the range
 			' into at most 256 steps. Adding 0.99999 before Int rounds up but leaves an exact
 			' power unchanged. For a range of 100: 100*10000/256 = 3906.25, log2 is about 11.93,
@@ -425,7 +429,7 @@ cmbInterval_ErrorHandler:
             If fTarget(i) > Maxval Then Maxval = fTarget(i)
         Next i
 
-        If UBound(iRun) > 0 Then
+        If UBound(iRun) > 0 AndAlso Maxval > Minval Then
             ' ND281 and iTNC now
             n = Int(Math.Log((Maxval - Minval) * 1000 / 64) / Math.Log(2) + 0.99999)
             mintMeasExpStart = n
@@ -453,6 +457,8 @@ cmbInterval_ErrorHandler:
             mStartPos = Minval
             If calcUnit = "inch" Then
                 Interval = Interval / 25.4
+                mEndPos = mEndPos / 25.4
+                mStartPos = mStartPos / 25.4
             End If
             txtH2Interval.Text = VB6.Format(Interval, Bfmt)
             txtH7Interval.Text = VB6.Format(Interval, Bfmt)
@@ -502,8 +508,13 @@ cmbInterval_ErrorHandler:
         End If
 
         txtRefPointValue.Text = "0"
-        txtH2Datum.Text = CStr(Minval)
-        txtH7Datum.Text = CStr(Minval)
+        If calcUnit = "inch" Then
+            txtH2Datum.Text = CStr(Minval / 25.4)
+            txtH7Datum.Text = CStr(Minval / 25.4)
+        Else
+            txtH2Datum.Text = CStr(Minval)
+            txtH7Datum.Text = CStr(Minval)
+        End If
 
 UpdateHNDIntervalListExit:
 		Exit Sub
