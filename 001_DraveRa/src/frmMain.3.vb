@@ -496,12 +496,18 @@ CloseErr:
 	End Sub
 
 	Private Sub frmMain_Closing(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-		' Cancel is written back on every path and nothing here changes it. Closing therefore goes
-		' ahead even after the save dialog is cancelled.
+		' Cancel is set when the user chose to save but the save did not go through, so the form
+		' stays open with the table.
 		Dim Cancel As Short = eventArgs.Cancel
 		On Error GoTo CloseErr
 		
-		Call CheckSave()
+		If mblnDirty And txtComp.Text <> "" Then
+			If MsgBox(IniLanguage.GetMessage("Do you want to save the compensation file before continue?"), MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+				SaveComp()
+				' SaveComp clears the dirty flag only when the save went through.
+				Cancel = mblnDirty
+			End If
+		End If
 		
 		
 		GoTo EventExitSub
