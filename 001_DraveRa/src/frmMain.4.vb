@@ -73,8 +73,17 @@ Partial Friend Class frmMain
     End Sub
 
     Public Sub mnuHelpContents_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelpContents.Click
+        On Error GoTo PROC_ERR
+
             ' The help file is looked for in the application folder under this fixed name.
             System.Diagnostics.Process.Start(VB6.GetPath & "\DraveRa.pdf")
+
+PROC_EXIT:
+        Exit Sub
+
+PROC_ERR:
+            ShowError()
+            Resume PROC_EXIT
     End Sub
 
     Public Sub mnuReceiveAuto_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuReceiveAuto.Popup
