@@ -93,11 +93,12 @@ Partial Friend Class frmMain
 				DoEvents()
 				If CancelAutoSend Then GoTo EXITHERE
 				DoEvents()
-				' The timeout path closes the file and the port itself, because it exits without
+				' The timeout path closes the file, the window and the port itself, because it exits without
 				' going through EXITHERE.
 				If VB.Timer - Wait > nbrLenOfLineEnd Then
 					ShowMsg(116)
 					FileClose(fnum)
+					formSend.Close()
 					Comm1.PortOpen = False
 					Me.Cursor = Cursors.Default
 					Exit Sub
@@ -149,6 +150,7 @@ ERRORHANDLER:
 		Dim nbrLenOfLineEnd As Short
 		Dim ParityError As Boolean
 		Dim Bytes As Integer
+		Dim sTail As String
 		
 		nbrLenOfLineEnd = CShort(VB.Val(getIni("Settings", "TimeOut", "", IniFilename)))
 		podavac = getIni(cmbCType.Text, "Footer", "", IniFilename)
@@ -215,7 +217,11 @@ ERRORHANDLER:
 				Bytes = Bytes + Len(sTxt)
 				frmWait.DefInstance.lblBytes.Text = Bytes
 				Wait = VB.Timer
-				If InStr(sTxt, podavac) > 0 Then
+				' sTail keeps the last Len(podavac) - 1 characters of earlier chunks, so a footer
+				' split between two chunks is found.
+				If Len(podavac) > 1 Then sTail = VB.Right(sTail, Len(podavac) - 1) Else sTail = ""
+				sTail = sTail & sTxt
+				If InStr(sTail, podavac) > 0 Then
 					' The footer only ends reception once more than 10 bytes arrived before this
 					' chunk. For example, a footer inside the first 8-byte chunk gives 8 - 8 = 0
 					' and reception continues.
@@ -253,6 +259,8 @@ EXITHERE:
 		Exit Sub
 		
 ERRORHANDLER: 
+		FileClose()
+		If Comm1.PortOpen Then Comm1.PortOpen = False
 		frmWait.DefInstance.Close()
 		Select Case Err.Number
 			Case 32755
@@ -351,6 +359,8 @@ ERRORHANDLER:
 					MsgBox(GetMessage("Error in compensation parameter file reading."))
 					' Failed compensation data is cleared so that no partial values are used.
 					Array.Clear(F16Comp, 0, F16Comp.Length)
+					Array.Clear(F16CompPositive, 0, F16CompPositive.Length)
+					Array.Clear(F16CompNegative, 0, F16CompNegative.Length)
 				End If
 			End If
 L2: 
