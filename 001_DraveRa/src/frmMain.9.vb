@@ -10,6 +10,7 @@ Partial Friend Class frmMain
   Private Function mfAutoTransPreparation(ByRef intAutoTransType As AutoTransType) As String
 
     'In case of cancel mfAutoTransPreparation yields ""
+    Dim intFH As Short
     On Error GoTo ShowError
     Cursor = Cursors.WaitCursor
 
@@ -38,7 +39,6 @@ Partial Friend Class frmMain
       Case AutoTransType.SendUnknown
         CMDialog1.DialogTitle = IniLanguage.GetMessage("Select file to be sent")
         CMDialog1.ShowOpen()
-        Dim intFH As Short
         intFH = CShort(FreeFile())
         FileOpen(intFH, CMDialog1.FileName, OpenMode.Input)
         Dim intCount As Short
@@ -67,12 +67,14 @@ Partial Friend Class frmMain
             MsgBox(IniLanguage.GetMessage("Cannot recognize file format!"), MsgBoxStyle.Critical)
         End Select
         FileClose(intFH)
+        intFH = 0
     End Select
     MsgBox(IniLanguage.GetMessage("Please confirm that the display unit has been properly connected and switched on."), MsgBoxStyle.Information)
 
     mfAutoTransPreparation = CMDialog1.FileName
 
 ExitTheFun:
+    If intFH <> 0 Then FileClose(intFH)
     Cursor = Cursors.Default
     Exit Function
 
@@ -207,7 +209,7 @@ ShowError:
         Do
           strString = LineInput(intFH)
           ' A "-" in column 29 marks a point with no value; it is counted and filled in once the
-          ' next valued point is read.
+          ' next valued point is read, unless no valued point precedes it.
           strUnit = Mid(strString, 29, 1)
           If strUnit = "-" Then
             intNewCount = CShort(intNewCount + 1)
@@ -222,10 +224,12 @@ ShowError:
               ' Missing points are linearly interpolated between the last valued point and this
               ' one, e.g. 0.010 at 2, dashes at 3 and 4, and 0.040 at 5 give a spacing of 0.010,
               ' so 3 = 0.020 and 4 = 0.030.
-              sngSpace = (H2Table.Point(intColumn) - H2Table.Point(intColumn - intNewCount - 1)) / (intNewCount + 1)
-              For intI = 1 To intNewCount
-                H2Table.Point(intColumn - intI) = H2Table.Point(intColumn) - intI * sngSpace
-              Next
+              If intColumn > intNewCount Then
+                sngSpace = (H2Table.Point(intColumn) - H2Table.Point(intColumn - intNewCount - 1)) / (intNewCount + 1)
+                For intI = 1 To intNewCount
+                  H2Table.Point(intColumn - intI) = H2Table.Point(intColumn) - intI * sngSpace
+                Next
+              End If
               intNewCount = 0
             End If
           End If
@@ -393,10 +397,12 @@ ShowError:
               H2Table.Point(intColumn) = Val(strUnit)
             End If
             If intNewCount Then
-              sngSpace = (H2Table.Point(intColumn) - H2Table.Point(intColumn - intNewCount - 1)) / (intNewCount + 1)
-              For intI = 1 To intNewCount
-                H2Table.Point(intColumn - intI) = H2Table.Point(intColumn) - intI * sngSpace
-              Next
+              If intColumn > intNewCount Then
+                sngSpace = (H2Table.Point(intColumn) - H2Table.Point(intColumn - intNewCount - 1)) / (intNewCount + 1)
+                For intI = 1 To intNewCount
+                  H2Table.Point(intColumn - intI) = H2Table.Point(intColumn) - intI * sngSpace
+                Next
+              End If
               intNewCount = 0
             End If
           End If
