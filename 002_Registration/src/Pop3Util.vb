@@ -41,6 +41,8 @@ Public Class Pop3Util
 
             MsgBox(ex.Message + vbCrLf + vbCrLf + ex.ToString(), MsgBoxStyle.Exclamation, "Socket Exception!")
 
+            Dispose()
+
             Throw New Exception("Connection Failed", ex)
 
         Catch ex As Exception
@@ -48,6 +50,8 @@ Public Class Pop3Util
             ' This also catches the greeting check's own failure, so every cause shows a message
             ' box first.
             MsgBox(ex.Message + vbCrLf + vbCrLf + ex.ToString(), MsgBoxStyle.Exclamation, "Exception!")
+
+            Dispose()
 
             Throw New Exception("Connection Failed", ex)
 
@@ -76,9 +80,9 @@ Public Class Pop3Util
 
         ' Set the Delimiter
         If multiLine Then
-            ' A multi-line reply counts as complete only once a CRLF pair followed by a dot has
+            ' A multi-line reply counts as complete only once a line holding a single dot has
             ' been received.
-            delimiter = vbCrLf & vbCrLf & "."
+            delimiter = vbCrLf & "." & vbCrLf
         Else
             delimiter = vbCrLf
         End If
