@@ -187,6 +187,7 @@ Partial Module CalcModule
 
 		Exit Function
 ErrHandler:
+		If Srl IsNot Nothing Then Srl.Close()
 		' Any error, including a Convert.ToInt16 value outside -32768 to 32767, shows the message
 		' and returns False, even after lines were already read.
 		MsgBox(IniLanguage.GetMessage("Error while reading the parameter file"))
@@ -223,6 +224,7 @@ ErrHandler:
 		ReadCompensationFileF15 = blnFound
 		Exit Function
 ErrHandler:
+		If Srl IsNot Nothing Then Srl.Close()
 		' The function result is never set before this point, so an error returns False.
 		MsgBox(IniLanguage.GetMessage("Error while reading the file"))
 		Exit Function
@@ -362,6 +364,7 @@ ErrHandler:
 
 		Exit Function
 ErrHandler:
+		If Srl IsNot Nothing Then Srl.Close()
 		MsgBox(IniLanguage.GetMessage("Error while reading the parameter file"))
 		Return False
 	End Function
@@ -530,6 +533,7 @@ ErrHandler:
 
 		Exit Function
 ErrHandler:
+		If Srl IsNot Nothing Then Srl.Close()
 		MsgBox(IniLanguage.GetMessage("Error while reading the parameter file"))
 		Return False
 	End Function
@@ -578,6 +582,7 @@ ErrHandler:
 		' Returning here keeps a successful read from falling through into ErrHandler.
 		Return blnFound
 ErrHandler:
+		If Srl IsNot Nothing Then Srl.Close()
 		MsgBox(IniLanguage.GetMessage("Error while reading the compensation file"))
 		Return False
 	End Function

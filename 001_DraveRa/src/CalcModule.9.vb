@@ -282,6 +282,7 @@ Partial Module CalcModule
         End If
 
 MSGerror:
+        If fIn IsNot Nothing Then fIn.Close()
         MsgBox(IniLanguage.GetMessage("DraveRa cannot recognize the format of the measurement file. Please send the measurement file to support@vendor.example for help."))
 
         Return -1

@@ -1181,6 +1181,7 @@ Module F16
             streamin.Close()
             ReadCompensationFileF16 = blnSuccess
         Catch ex As Exception
+            If streamin IsNot Nothing Then streamin.Close()
             MsgBox(ex.ToString, MsgBoxStyle.Critical, "Error")
             ReadCompensationFileF16 = False
         End Try
