@@ -1159,7 +1159,7 @@ Module F16
                     ' The five digits after the N give the parameter number; its distance from the
                     ' range start is the table index.
                     i = Convert.ToInt32(s.Substring(shtValuePosition + 1, 5), System.Globalization.CultureInfo.InvariantCulture)
-                    If i >= 10000 And i <= 12559 Then
+                    If i >= 10000 And i <= 10000 + UBound(F16Comp) Then
                         shtFanucComp = ReadFanucParameter(s, 0)
                         i = i - 10000
                         F16Comp(i) = Convert.ToInt16(shtFanucComp, System.Globalization.CultureInfo.InvariantCulture)
