@@ -406,11 +406,14 @@ ErrorHandlerResume:
                     H7Table.Point(ipt) = Val(strSubString)
                 End If
                 If nullCount Then
-                    'linear interpolation between the two values that were not loaded
-                    sngInterval = (H7Table.Point(ipt) - H7Table.Point(ipt - nullCount - 1)) / (nullCount + 1)
-                    For j = 1 To nullCount
-                        H7Table.Point(ipt - j) = H7Table.Point(ipt) - (j * sngInterval)
-                    Next
+                    ' Missing points before the first loaded one stay 0.
+                    If ipt > nullCount Then
+                        'linear interpolation between the two values that were not loaded
+                        sngInterval = (H7Table.Point(ipt) - H7Table.Point(ipt - nullCount - 1)) / (nullCount + 1)
+                        For j = 1 To nullCount
+                            H7Table.Point(ipt - j) = H7Table.Point(ipt) - (j * sngInterval)
+                        Next
+                    End If
                     nullCount = 0
                 End If
             End If
@@ -536,11 +539,14 @@ ErrorHandlerResume:
                     H7Table.Point(ipt) = Val(strSubString)
                 End If
                 If nullCount Then
-                    'linear interpolation between the two values that were not loaded
-                    dblInterval = (H7Table.Point(ipt) - H7Table.Point(ipt - nullCount - 1)) / (nullCount + 1)
-                    For j = 1 To nullCount
-                        H7Table.Point(ipt - j) = H7Table.Point(ipt) - (j * dblInterval)
-                    Next
+                    ' Missing points before the first loaded one stay 0.
+                    If ipt > nullCount Then
+                        'linear interpolation between the two values that were not loaded
+                        dblInterval = (H7Table.Point(ipt) - H7Table.Point(ipt - nullCount - 1)) / (nullCount + 1)
+                        For j = 1 To nullCount
+                            H7Table.Point(ipt - j) = H7Table.Point(ipt) - (j * dblInterval)
+                        Next
+                    End If
                     nullCount = 0
                 End If
             End If
