@@ -465,6 +465,7 @@ Hyppy:
         ' rows are interleaved by position, and the block below regroups them by run. Example: 3
         ' runs and 4 positions give xx = 3 and L = 12 / 3 = 4, so run 2 position 3 moves from old
         ' index 8 to new index 7.
+        If UBound(iRun) < 2 Then GoTo complete
         If iRun(1) = iRun(2) Then GoTo AllGood
         lookRun = CType(iRun.Clone, Short())
         lookPos = CType(iPos.Clone, Short())
