@@ -633,8 +633,8 @@ H2Err:
             ' 120, which keeps both values in the two ranges ValidateFanucInput accepts. The axis
             ' text is 1-based and F30Par is indexed from 0.
             If Not gblnMachineParameterRead OrElse (gblnMachineParameterRead AndAlso Not F30Par(Convert.ToInt16(cmbFanucAx.Text) - 1).blnBidirection) Then 'non-bidirectional compensation vs setting machine par.
-                If IsNumeric(txtOffSetFanuc.Text) Then
-                    Dim shtOffset As Short = Convert.ToInt16(txtOffSetFanuc.Text)
+                Dim shtOffset As Short
+                If Short.TryParse(txtOffSetFanuc.Text, shtOffset) Then
                     If shtOffset >= 3000 Then
                         txtOffsetFanucNegative.Text = (shtOffset - 3000).ToString
                     Else
