@@ -189,10 +189,60 @@ Public Class CalcTests
         AssertLines(Calc(HEIDENHAIN_ND700, "0"), "ND-720        MM", "AXIS X        =      0", "SPACING X     =     10", "DATUM X       =   +    0.0000", "X    NR. 10   =   +    0.0031", "X    NR. 40   =   +    0.0120", "X    NR. 41   =    ----------")
     End Sub
 
+    ' A one-way old table, 0.002 mm everywhere, is added whole to either kind of calculation.
+    <TestCase(False)>
+    <TestCase(True)>
+    Public Sub CalcBeckhoffAddsOneWayOldTable(ByVal blnBidirectional As Boolean)
+        Dim strFile As String = IO.Path.Combine(strDir, "old.lis")
+        Dim lastRow = Function(strText As String, strColumn As String) CInt(strText.Split(New String() {vbCrLf}, StringSplitOptions.None).First(Function(s) s.StartsWith("kw.ssfk.table[4]." & strColumn)).Substring(40))
+        IO.File.WriteAllText(strFile, "kw.ssfk.interval                        100000" & vbCrLf & "kw.ssfk.kw_startpos                     -100000" & vbCrLf & "kw.ssfk.kw_nr_max                       5" & vbCrLf & "kw.ssfk.bilateral                       0" & vbCrLf & String.Concat(Enumerable.Range(0, 5).Select(Function(i) "kw.ssfk.table[" & i & "].pos                    20" & vbCrLf)))
+        Dim strNew As String = Calc(BECKHOFF, "10", Sub() frm.chkBeckhoffBidirectional.Checked = blnBidirectional)
+        Dim strSum As String = Calc(BECKHOFF, "10", Sub()
+                                                       ans.Add(strFile)
+                                                       frm.mnuFileComp.PerformClick()
+                                                       frm.chkBeckhoffBidirectional.Checked = blnBidirectional
+                                                   End Sub)
+        frm.chkBeckhoffAccumulative.Checked = False
+        gblnMachineParameterRead = False
+        Assert.AreEqual(lastRow(strNew, "pos") + 20, lastRow(strSum, "pos"))
+        If blnBidirectional Then Assert.AreEqual(lastRow(strNew, "neg") + 20, lastRow(strSum, "neg"))
+    End Sub
+
     <Test>
     Public Sub CalcBeckhoffBothDirections()
         ' Positions from the reference in 0.0001 mm, corrections the negative error of each direction
         AssertLines(Calc(BECKHOFF, "10", Sub() frm.chkBeckhoffBidirectional.Checked = True), "kopf.log_achs_nr                        1", "kw.ssfk.kw_startpos                     -100000", "kw.ssfk.kw_nr_max                       5", "kw.ssfk.bilateral                       1", "kw.ssfk.table[4].setpoint               300000", "kw.ssfk.table[0].pos                    0", "kw.ssfk.table[4].pos                    -120", "kw.ssfk.table[0].neg                    -50", "kw.ssfk.table[4].neg                    -170")
+    End Sub
+
+    ' 40 mm at 0.3125 mm is 128 intervals, 129 points: one more than the 128 slots of an axis.
+    <Test>
+    Public Sub CalcFanuc00PastSlotsIsRefused()
+        Assert.AreEqual("", Calc(FANUC00, "10", Sub()
+                                                     frm.txtIntervalFanuc.Text = "0.3125" : frm.txtUnitFanuc.Text = "0.0001"
+                                                 End Sub))
+        CollectionAssert.Contains(ans.Shown, "Maximum number of compensation points for current axis exceeded 128.")
+    End Sub
+
+    ' A resolution typed with a point is read as such where the decimal separator is a comma.
+    <Test>
+    Public Sub CalcSiemens800ResolutionWithPointInCommaCulture()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            AssertLines(Calc(SIEMENS800, "10"), "N3240=3332", "N3280=1")
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    ' TNC numbers: a value that runs to the end of the text is read whole, and a fraction that
+    ' rounds to a whole unit is carried.
+    <Test>
+    Public Sub TncNumbers()
+        Assert.AreEqual(0.001, CvTNC("+0,0010"), 0.0000001)
+        Assert.AreEqual(12, CvTNC("12"), 0.0000001)
+        Assert.AreEqual("+3", strTNC(2.99996, 4))
+        Assert.AreEqual("-3", strTNC(-2.99996, 4))
     End Sub
 
     <Test>

@@ -70,6 +70,40 @@ Public Class MeasurementTests
         Next i
     End Sub
 
+    ' Blank lines in a Jena file, after the title and between data rows, are passed over.
+    <Test>
+    Public Sub ReadsJenaWithBlankLines()
+        Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "DraveRa.blank.txt")
+        Dim lstLines As List(Of String) = IO.File.ReadAllLines(DataFile("meas_jena.txt")).ToList()
+        lstLines.Insert(3, "")
+        lstLines.Insert(1, "")
+        IO.File.WriteAllLines(strFile, lstLines)
+
+        Using New Answerer()
+            Assert.IsTrue(frmMain.DefInstance.ReadMFile(MeasureFileType.Jena, strFile))
+        End Using
+        Assert.AreEqual(10, UBound(iRun))
+        Assert.AreEqual(E2(4), fErrorValue(10), 0.000005)
+    End Sub
+
+    ' The ND datum, the lowest target, is shown in the unit of the measurement, as the intervals
+    ' beside it are, also after a conversion.
+    <Test>
+    Public Sub DatumInMeasurementUnit()
+        Dim frm As frmMain = frmMain.DefInstance
+        Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "DraveRa.datum.lst")
+        IO.File.WriteAllLines(strFile, {"10.0004,20.0011,30.0019,40.0026,50.0032", "50.0034,40.0028,30.0021,20.0013,10.0006"})
+
+        SelectMeasUnit(UNIT_INCH)
+        Assert.IsTrue(frm.ReadMFile(MeasureFileType.List, strFile))
+        Assert.AreEqual(10, String2Double(frm.txtH2Datum.Text), 0.0001)
+        Assert.AreEqual(10, String2Double(frm.txtH7Datum.Text), 0.0001)
+        frm.mTomm_Click(frm.mTomm, EventArgs.Empty)
+        Assert.AreEqual(254, String2Double(frm.txtH7Datum.Text), 0.001)
+        frm.mToInch_Click(frm.mToInch, EventArgs.Empty)
+        Assert.AreEqual(10, String2Double(frm.txtH7Datum.Text), 0.0001)
+    End Sub
+
     <Test>
     Public Sub WrongFormatEndsInReadersMessage()
         Dim frm As frmMain = frmMain.DefInstance

@@ -192,6 +192,25 @@ Public Class ParameterTests
         Assert.AreEqual(0.01, H7Table.Point(4), 0.000001)
     End Sub
 
+    ' A table whose first point has no value: it stays 0, and the rest is read.
+    <TestCase("Heidenhain ND 2xx B", 4, "nd281_comp64.txt")>
+    <TestCase("Heidenhain ND 7xx", 2, "nd760_comp64.txt")>
+    Public Sub HeidenhainNdFirstPointMissing(ByVal strType As String, ByVal intModel As Integer, ByVal strFile As String)
+        Dim strCopy As String = IO.Path.Combine(IO.Path.GetTempPath(), strFile)
+        Dim astrLines() As String = IO.File.ReadAllLines(DataFile(strFile))
+        Dim i As Integer = Array.FindIndex(astrLines, Function(s) s.Contains("NR. 00"))
+        astrLines(i) = astrLines(i).Substring(0, astrLines(i).IndexOf("=")) & astrLines(i + 3).Substring(astrLines(i + 3).IndexOf("="))
+        IO.File.WriteAllLines(strCopy, astrLines)
+        ChooseType(strType)
+        If strType = "Heidenhain ND 7xx" Then frm.cmbH7Model.SelectedIndex = intModel Else frm.cmbH2Model.SelectedIndex = intModel
+
+        CollectionAssert.IsEmpty(ReadCompWith(strCopy))
+        Dim dblPoints() As Double = If(strType = "Heidenhain ND 7xx", H7Table.Point, H2Table.Point)
+        Assert.AreEqual(0, dblPoints(0), 0.000001)
+        Assert.AreEqual(0.002, dblPoints(1), 0.000001)
+        Assert.AreEqual(0.007, dblPoints(3), 0.000001)
+    End Sub
+
     <Test>
     Public Sub HeidenhainTnc()
         ChooseType("Heidenhain TNC 426/430, iTNC530")

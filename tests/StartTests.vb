@@ -97,6 +97,22 @@ Public Class StartTests
         Assert.AreEqual(strType <> "Fanuc 0/00", mfrm.txtMagFanuc.Visible)
     End Sub
 
+    ' Closing with an unsaved table asks to save it; when the save dialog is cancelled, the
+    ' window stays open with the table.
+    <Test>
+    Public Sub YCloseWithSaveCancelledKeepsTable()
+        Dim fldDirty As Reflection.FieldInfo = GetType(frmMain).GetField("mblnDirty", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        mfrm.txtComp.Text = "N1 P0"
+        fldDirty.SetValue(mfrm, True)
+        Using ans As New Answerer()
+            ans.Add("Yes", "Cancel")
+            mfrm.Close()
+        End Using
+        fldDirty.SetValue(mfrm, False)
+        Assert.IsTrue(mfrm.Visible)
+        Assert.AreEqual("N1 P0", mfrm.txtComp.Text)
+    End Sub
+
     ' Runs last (NUnit orders by name within the fixture): closing writes the type and model.
     <Test>
     Public Sub ZExitWritesControllerAndModel()
