@@ -327,8 +327,8 @@ FileFormatError:
 		Dim dblUnit0, dblSpacing, dblUnit2, dblBacklash As Double
 		Dim CompensationModifier As Double  'Compensation adjust + direction value
 		Dim ArrayValue_X, ArrayValue_Y As Double
-		Dim BlueDiamond() As Double
-		Dim RedFrogs() As Double
+		Dim dblTargets() As Double
+		Dim dblErrors() As Double
 		Dim intLength As Integer
 		Dim TableType As Integer
 		On Error GoTo FileFormatError
@@ -378,8 +378,8 @@ FileFormatError:
 		If dblSpacing = 0 Then GoTo FileFormatError
 		' Both ends are counted: start 0, end 100, spacing 10 gives 11 points.
 		intLength = Math.Ceiling((dblUnitCompensator - dblUnit2) / dblSpacing) + 1
-		ReDim BlueDiamond(intLength)
-		ReDim RedFrogs(intLength)
+		ReDim dblTargets(intLength)
+		ReDim dblErrors(intLength)
 
 		blnRunDataStart = False
 		blnCompDataStart = False
@@ -405,9 +405,9 @@ FileFormatError:
 			ElseIf blnCompDataStart Then
 				If strString = "" Then Exit For  ' End of first table reached, compensations start
 				strTemp = strString.Split(New String() {"  "}, System.StringSplitOptions.RemoveEmptyEntries)
-				BlueDiamond(ValueCount) = Val(strTemp(1)) * ArrayValue_X
+				dblTargets(ValueCount) = Val(strTemp(1)) * ArrayValue_X
 
-				RedFrogs(ValueCount) = Val(strTemp(2)) * ArrayValue_Y
+				dblErrors(ValueCount) = Val(strTemp(2)) * ArrayValue_Y
 
 				ValueCount = ValueCount + 1
 				If ValueCount > intLength Then
@@ -435,14 +435,14 @@ FileFormatError:
 					ArrayValue_Y = ParseRenishawCarto(strString.Substring(19).Trim(New [Char]() {"("c, ")"c, CType(" ", Char)}), blnInch)
 				ElseIf blnMeasurementStart Then
 					If strString = "" Then Exit For
-					BlueDiamond(ValueCount) = (Convert.ToDouble(strString, System.Globalization.CultureInfo.InvariantCulture) * ArrayValue_X)
+					dblTargets(ValueCount) = (Convert.ToDouble(strString, System.Globalization.CultureInfo.InvariantCulture) * ArrayValue_X)
 					ValueCount = ValueCount + 1
 					If ValueCount > intLength Then
 						blnMeasurementStart = False
 					End If
 				ElseIf blnCompDataStart Then
 					If strString = "" Then Exit For  ' End of first table reached, compensations start
-					RedFrogs(ValueCount) = (Convert.ToDouble(strString, System.Globalization.CultureInfo.InvariantCulture) * ArrayValue_Y)
+					dblErrors(ValueCount) = (Convert.ToDouble(strString, System.Globalization.CultureInfo.InvariantCulture) * ArrayValue_Y)
 					ValueCount = ValueCount + 1
 					If ValueCount > intLength Then
 						Exit For
@@ -471,16 +471,16 @@ FileFormatError:
 				intLinePosition = (intRunReminder - 1) * intLength + ValueCount
 				iRun(intLinePosition) = intRunReminder
 				iPos(intLinePosition) = ValueCount
-				fTargetValue(intLinePosition) = BlueDiamond(iPos(intLinePosition))
+				fTargetValue(intLinePosition) = dblTargets(iPos(intLinePosition))
 				If blnTableTypeIncremental Then
 					' Incremental entries are deltas summed per run: 0.002 then 0.003 give errors
 					' 0.002 and 0.005. dblTemp restarts at 0 for each run.
-					fErrorValue(intLinePosition) = dblTemp + RedFrogs(iPos(intLinePosition)) * CompensationModifier
+					fErrorValue(intLinePosition) = dblTemp + dblErrors(iPos(intLinePosition)) * CompensationModifier
 					dblTemp = fErrorValue(intLinePosition)
 				Else
 					' CompensationModifier is -1 when the file states values as compensation,
 					' which turns them into errors.
-					fErrorValue(intLinePosition) = RedFrogs(iPos(intLinePosition)) * CompensationModifier
+					fErrorValue(intLinePosition) = dblErrors(iPos(intLinePosition)) * CompensationModifier
 				End If
 
 				' Backlash is split around the table: with 0.01, run 1 gets +0.005 and run 2 gets
