@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports System.Linq
 
-' Calculate (J7) and Save (J8) through File > Calculate, File > Save and the save prompt of CheckSave.
+' Calculate and Save through File > Calculate, File > Save and the save prompt of CheckSave.
 ' data/calc/lin.lst: targets 0 to 40 mm, run 1 forward with an error of 0.0003 mm per mm, run 2 back
 ' 0.005 mm higher (backlash). With the reference point at 10 mm the error of both runs averaged is
 ' -0.003, 0, 0.003, 0.006, 0.009 mm at 0, 10, 20, 30, 40: 0.003 mm more every 10 mm.

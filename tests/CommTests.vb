@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Communication (J9, J10): Communication > Send / Receive and the automatic ND 2xx B / ND 7xx
+' Communication: Communication > Send / Receive and the automatic ND 2xx B / ND 7xx
 ' transfers, from the menu handlers, against the device stand-in stubs/NDPeer/ndpeer.sh that socat
 ' puts on the other end of a pty; COM1 is that pty (MSCOMM_COM1). A timer answers the dialogs as a
 ' user would: the file dialog gets mstrFile, the port settings OK, message boxes are noted and closed.

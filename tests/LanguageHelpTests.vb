@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Language (J11) and help (J12): IniLanguage's lookup and the help file HelpClass builds. The
+' Language and help: IniLanguage's lookup and the help file HelpClass builds. The
 ' translation data/lang/language.tst is copied first, as the lookup writes missing keys into it.
 <TestFixture>
 Public Class LanguageHelpTests

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports System.Linq
 
-' Open measurement (J3) and the Units menu (J4), through frmMain.ReadMFile, the part of OpenMFile
+' Open measurement and the Units menu, through frmMain.ReadMFile, the part of OpenMFile
 ' after its two dialogs.
 <TestFixture>
 Public Class MeasurementTests

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
-' Read machine parameters (J5) and old compensation tables (J6): File > Read Parameters (ReadFile)
+' Read machine parameters and old compensation tables: File > Read Parameters (ReadFile)
 ' and File > Read Compensation (mnuFileComp_Click) per controller type, with the windows they open
 ' answered by a timer. Files: data/param and the UnitTest fixtures in data.
 <TestFixture>

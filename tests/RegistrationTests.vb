@@ -6,7 +6,7 @@ Imports System.Resources
 Imports Microsoft.Win32
 Imports Registration
 
-' Registration and trial licence (J13, the licence part of J1): the trial data clsRegInfo keeps
+' Registration and trial licence (also the licence check of the start): the trial data clsRegInfo keeps
 ' under HKCU\<key>, the request text and frmRegInfo's checks.
 ' Every key is made under a test name of its own and deleted afterwards; the program's keys are
 ' never touched. No path here reaches a MsgBox or a modal dialog.

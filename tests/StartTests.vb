@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Start (J1), controller type choice (J2) and exit (J14), through frmMain's own Load, type switch
+' Start, controller type choice and exit, through frmMain's own Load, type switch
 ' and Closed handlers. The registration option dialog of a trial start is answered with "send
 ' registration info", whose form is then closed, as a user would.
 <TestFixture>
