@@ -25,7 +25,7 @@ Public Class CommTests
         IO.Directory.CreateDirectory(mstrDir)
         IniFilename = IO.Path.Combine(mstrDir, "DraveRa.ini")
         ' The settings the program ships with (ACK TimeOut, each type's Footer), none added here.
-        IO.File.Copy(IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "..", "..", "..", "..", "001_DraveRa", "src", "DraveRa.ini"), IniFilename, True)
+        IO.File.Copy(IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "..", "..", "..", "..", "DraveRa", "src", "DraveRa.ini"), IniFilename, True)
         Environment.SetEnvironmentVariable("MSCOMM_COM1", IO.Path.Combine(mstrDir, "ttyA"))
     End Sub
 
