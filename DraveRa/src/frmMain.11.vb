@@ -138,18 +138,17 @@ mTemp:
                         ' Each poll replaces sAnsw, so the wait ends only on a read that returns
                         ' the ACK byte alone. NAK aborts the transfer, and waiting longer than the
                         ' TimeOut setting aborts with message 116.
-                        Do Until sAnsw = Chr(6)
+                        Do Until sAnsw = ACK
                             If CancelIT = True Then
                                 GoTo closeFile
                             End If
-                            If sAnsw = Chr(21) Then
+                            If sAnsw = NACK Then
                                 MsgBox(IniLanguage.GetMessage("Command not recognized!"), MsgBoxStyle.Critical)
                                 GoTo closeFile
                             End If
                             System.Windows.Forms.Application.DoEvents()
                             If VB.DateAndTime.Timer - dStart > nLength Then
-                                Dim nText As Short = 116
-                                ShowMsg(nText)
+                                ShowMsg(116)
                                 Comm1.PortOpen = False
                                 Me.Cursor = System.Windows.Forms.Cursors.Default
                                 GoTo closeFile
@@ -212,14 +211,13 @@ mTemp:
                         Comm1.Output = Command
                         sAnsw = ""
                         dStart = VB.DateAndTime.Timer
-                        Do Until sAnsw = Chr(6)
+                        Do Until sAnsw = ACK
                             If CancelIT = True Then
                                 GoTo closeFile
                             End If
                             System.Windows.Forms.Application.DoEvents()
                             If VB.DateAndTime.Timer - dStart > nLength Then
-                                Dim nText As Short = 116
-                                ShowMsg(nText)
+                                ShowMsg(116)
                                 Comm1.PortOpen = False
                                 Me.Cursor = System.Windows.Forms.Cursors.Default
                                 GoTo closeFile
@@ -239,18 +237,17 @@ mTemp:
                 Command = Chr(27) & "S" & "0000" & vbCr
                 Comm1.Output = Command
                 dStart = VB.DateAndTime.Timer
-                Do Until sAnsw = Chr(6)
+                Do Until sAnsw = ACK
                     If CancelIT = True Then
                         GoTo closeFile
                     End If
-                    If sAnsw = Chr(21) Then
+                    If sAnsw = NACK Then
                         MsgBox(IniLanguage.GetMessage("Command not recognized!"), MsgBoxStyle.Critical)
                         GoTo closeFile
                     End If
                     System.Windows.Forms.Application.DoEvents()
                     If VB.DateAndTime.Timer - dStart > nLength Then
-                        Dim nText As Short = 116
-                        ShowMsg(nText)
+                        ShowMsg(116)
                         Comm1.PortOpen = False
                         Me.Cursor = System.Windows.Forms.Cursors.Default
                         GoTo closeFile
@@ -393,16 +390,15 @@ Private Function mfAutoSendH7(ByRef fName As String, ByRef intComType As AutoTra
                 If i = 1 Then
                     Sleep(500)
                 Else
-                    Do Until sAnsw = Chr(6)
+                    Do Until sAnsw = ACK
                         If CancelAutoSend = True Then GoTo closeFile
-                        If sAnsw = Chr(21) Then
+                        If sAnsw = NACK Then
                             MsgBox(IniLanguage.GetMessage("Command not recognized!"), MsgBoxStyle.Critical)
                             GoTo closeFile
                         End If
                         System.Windows.Forms.Application.DoEvents()
                         If VB.DateAndTime.Timer - dStart > nLength Then
-                            Dim nText As Short = 116
-                            ShowMsg(nText)
+                            ShowMsg(116)
                             Comm1.PortOpen = False
                             Me.Cursor = System.Windows.Forms.Cursors.Default
                             GoTo closeFile
@@ -431,8 +427,7 @@ Private Function mfAutoSendH7(ByRef fName As String, ByRef intComType As AutoTra
                 Do While Comm1.OutBufferCount > 0
                     System.Windows.Forms.Application.DoEvents()
                     If VB.DateAndTime.Timer - dStart > nLength Then
-                        Dim nText As Short = 116
-                        ShowMsg(nText)
+                        ShowMsg(116)
                         GoTo closeFile
                     End If
                 Loop
@@ -451,16 +446,15 @@ Private Function mfAutoSendH7(ByRef fName As String, ByRef intComType As AutoTra
                 ' S0000 resets the unit, which gives no answer, so its wait ends on the ACK of S0002.
                 If i < 3 Then sAnsw = ""
                 dStart = VB.DateAndTime.Timer
-                Do Until sAnsw = Chr(6)
+                Do Until sAnsw = ACK
                     If CancelAutoSend = True Then GoTo closeFile
-                    If sAnsw = Chr(21) Then
+                    If sAnsw = NACK Then
                         MsgBox(IniLanguage.GetMessage("Command not recognized!"), MsgBoxStyle.Critical)
                         GoTo closeFile
                     End If
                     System.Windows.Forms.Application.DoEvents()
                     If VB.DateAndTime.Timer - dStart > nLength Then
-                        Dim nText As Short = 116
-                        ShowMsg(nText)
+                        ShowMsg(116)
                         Comm1.PortOpen = False
                         Me.Cursor = System.Windows.Forms.Cursors.Default
                         GoTo closeFile
