@@ -65,29 +65,29 @@ Partial Friend Class frmMain
                     If Send2Ready Then Exit For
                     Select Case x
                         Case 1
-                            stmp = CStr(Chr(27)) & "S0000" & CStr(Chr(13))
+                            stmp = Chr(27) & "S0000" & Chr(13)
                         Case 2
-                            stmp = CStr(Chr(27)) & "S0001" & CStr(Chr(13))
+                            stmp = Chr(27) & "S0001" & Chr(13)
                         Case 3
-                            stmp = CStr(Chr(27)) & "T1000" & CStr(Chr(13))
+                            stmp = Chr(27) & "T1000" & Chr(13)
                         Case 4
-                            stmp = CStr(Chr(27)) & "T0000" & CStr(Chr(13))
+                            stmp = Chr(27) & "T0000" & Chr(13)
                         Case 5
-                            stmp = CStr(Chr(27)) & "T0004" & CStr(Chr(13))
+                            stmp = Chr(27) & "T0004" & Chr(13)
                         Case 6
-                            stmp = CStr(Chr(27)) & "T0008" & CStr(Chr(13))
+                            stmp = Chr(27) & "T0008" & Chr(13)
                         Case 7
-                            stmp = CStr(Chr(27)) & "T0006" & CStr(Chr(13))
+                            stmp = Chr(27) & "T0006" & Chr(13)
                         Case 8
-                            stmp = CStr(Chr(27)) & "T0001" & CStr(Chr(13))
+                            stmp = Chr(27) & "T0001" & Chr(13)
                         Case 9
-                            stmp = CStr(Chr(27)) & "T0005" & CStr(Chr(13))
+                            stmp = Chr(27) & "T0005" & Chr(13)
                         Case 10
-                            stmp = CStr(Chr(27)) & "T0003" & CStr(Chr(13))
+                            stmp = Chr(27) & "T0003" & Chr(13)
                         Case 11
-                            stmp = CStr(Chr(27)) & "T0104" & CStr(Chr(13))
+                            stmp = Chr(27) & "T0104" & Chr(13)
                         Case 12
-                            stmp = CStr(Chr(27)) & "T0104" & CStr(Chr(13))
+                            stmp = Chr(27) & "T0104" & Chr(13)
                         Case Else
                     End Select
 
@@ -346,40 +346,40 @@ Ausgang2:
                     Select Case x
                         Case 1
                             'Close the communication between CNC and Quattro
-                            stmp = CStr(Chr(27)) & "S0000" & CStr(Chr(13))
+                            stmp = Chr(27) & "S0000" & Chr(13)
                         Case 2
                             'Disable the send to insound the CNC 
-                            stmp = CStr(Chr(27)) & "S0001" & CStr(Chr(13))
+                            stmp = Chr(27) & "S0001" & Chr(13)
                         Case 3
                             'Prepare data block 0
-                            stmp = CStr(Chr(27)) & "T1000" & CStr(Chr(13))
+                            stmp = Chr(27) & "T1000" & Chr(13)
                         Case 4
                             'Load data block 1
-                            stmp = CStr(Chr(27)) & "T0000" & CStr(Chr(13))
+                            stmp = Chr(27) & "T0000" & Chr(13)
                         Case 5
                             'Build up parameter
-                            stmp = CStr(Chr(27)) & "T0004" & CStr(Chr(13))
+                            stmp = Chr(27) & "T0004" & Chr(13)
                         Case 6
                             'Append some bytes
-                            stmp = CStr(Chr(27)) & "T0008" & CStr(Chr(13))
+                            stmp = Chr(27) & "T0008" & Chr(13)
                         Case 7
                             'Write to CNC-RAM/ROM
-                            stmp = CStr(Chr(27)) & "T0006" & CStr(Chr(13))
+                            stmp = Chr(27) & "T0006" & Chr(13)
                         Case 8
                             'Prepare for Send
-                            stmp = CStr(Chr(27)) & "T0001" & CStr(Chr(13))
+                            stmp = Chr(27) & "T0001" & Chr(13)
                         Case 9
                             'Remove parameter
-                            stmp = CStr(Chr(27)) & "T0005" & CStr(Chr(13))
+                            stmp = Chr(27) & "T0005" & Chr(13)
                         Case 10
                             'Set up for reception
-                            stmp = CStr(Chr(27)) & "T0003" & CStr(Chr(13))
+                            stmp = Chr(27) & "T0003" & Chr(13)
                         Case 11
                             'Communication wavebeginning
-                            stmp = CStr(Chr(27)) & "T0104" & CStr(Chr(13))
+                            stmp = Chr(27) & "T0104" & Chr(13)
                         Case 12
                             'Communication wavebeginning
-                            stmp = CStr(Chr(27)) & "T0104" & CStr(Chr(13))
+                            stmp = Chr(27) & "T0104" & Chr(13)
                         Case Else
                     End Select
 
