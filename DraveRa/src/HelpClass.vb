@@ -3,7 +3,6 @@ Option Strict On
 
 
 Imports Microsoft.Win32
-Imports System.Diagnostics
 
 'The help file is the .pdf in the same directory with the same basename as the .exe
 Public Class HelpClass
