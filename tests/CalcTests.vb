@@ -137,21 +137,24 @@ Public Class CalcTests
 
     ' The reference at the first target is sample 0, and adding the old table (reference 10,
     ' interval 100) pairs the points at the same distance from the reference: new corrections
-    ' -1 -2 0 1 0 plus old 2 0 -1 1 0 after its reference.
-    <Test>
-    Public Sub CalcFanuc16ReferenceAtFirstPointAddsOldTable()
+    ' -1 -2 0 1 0 plus old 2 0 -1 1 0 after its reference. The old negative table starts at 3626
+    ' (3020), which is index 20 of F16CompNegative.
+    <TestCase(False)>
+    <TestCase(True)>
+    Public Sub CalcFanuc16ReferenceAtFirstPointAddsOldTable(ByVal blnNegative As Boolean)
         Dim sngTarget() As Single = {0, 0, 100, 200, 300, 400, 500}
         Dim sngError() As Single = {0, 0, 0.001, 0.003, 0.003, 0.002, 0.002}
         Dim shtAct, shtCount, shtRef, shtMax As Short
         Dim shtValue() As Short = Nothing
-        Array.Copy(New Short() {0, 2, 0, -1, 1, 0}, 0, F16Comp, 10, 6)
-        F16Par(0) = New F16Params With {.shtStartPointNr = 10, .shtStopPointNr = 15, .shtRefPointNr = 10, .sngInterval = 100, .shtMagnifier = 1, .sngDMUnit = 0.001}
+        Dim shtOld() As Short = If(blnNegative, F16CompNegative, F16Comp)
+        Array.Copy(New Short() {0, 2, 0, -1, 1, 0}, 0, shtOld, If(blnNegative, 20, 10), 6)
+        F16Par(0) = New F16Params With {.shtStartPointNr = 10, .shtStopPointNr = 15, .shtRefPointNr = 10, .sngInterval = 100, .shtMagnifier = 1, .sngDMUnit = 0.001, .shtStartPointNrNegative = 3020}
 
-        Assert.IsTrue(CalcCompParamF16(1, 100, 10, 1, 0.001, 1, sngTarget, sngError, True, F16Comp, shtAct, shtCount, shtValue, shtRef, shtMax, 1, New F16Params(6) {}, CompensationType.Average))
+        Assert.IsTrue(CalcCompParamF16(1, 100, 10, 1, 0.001, 1, sngTarget, sngError, True, shtOld, shtAct, shtCount, shtValue, shtRef, shtMax, 1, New F16Params(6) {}, If(blnNegative, CompensationType.Negative, CompensationType.Average)))
         Assert.AreEqual(0, shtRef)
         Assert.AreEqual(New Short() {0, 1, -2, -1, 2, 0}, shtValue)
         F16Par(0) = Nothing
-        Array.Clear(F16Comp, 10, 6)
+        Array.Clear(shtOld, 0, shtOld.Length)
     End Sub
 
     <Test>

@@ -71,19 +71,33 @@ Public Class MeasurementTests
     End Sub
 
     ' Blank lines in a Jena file, after the title and between data rows, are passed over.
-    <Test>
-    Public Sub ReadsJenaWithBlankLines()
+    ' The lines end in CR LF.
+    <TestCase(CInt(MeasureFileType.Jena), "meas_jena.txt")>
+    <TestCase(CInt(MeasureFileType.HP5529), "meas_hp5529.txt")>
+    <TestCase(CInt(MeasureFileType.AsciiE1733A), "meas_e1733a.txt")>
+    Public Sub ReadsWithBlankLines(ByVal intType As Integer, ByVal strName As String)
         Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "DraveRa.blank.txt")
-        Dim lstLines As List(Of String) = IO.File.ReadAllLines(DataFile("meas_jena.txt")).ToList()
-        lstLines.Insert(3, "")
+        Dim lstLines As List(Of String) = IO.File.ReadAllLines(DataFile(strName)).ToList()
+        lstLines.Insert(lstLines.Count - 2, "")
         lstLines.Insert(1, "")
-        IO.File.WriteAllLines(strFile, lstLines)
+        IO.File.WriteAllText(strFile, String.Join(vbCrLf, lstLines) & vbCrLf)
 
         Using New Answerer()
-            Assert.IsTrue(frmMain.DefInstance.ReadMFile(MeasureFileType.Jena, strFile))
+            Assert.IsTrue(frmMain.DefInstance.ReadMFile(CType(intType, MeasureFileType), strFile))
         End Using
         Assert.AreEqual(10, UBound(iRun))
         Assert.AreEqual(E2(4), fErrorValue(10), 0.000005)
+    End Sub
+
+    ' A file that names no unit for the errors gives them in the unit of the positions.
+    <TestCase(CInt(MeasureFileType.HP5529), "meas_hp5529.txt")>
+    <TestCase(CInt(MeasureFileType.AsciiE1733A), "meas_e1733a.txt")>
+    Public Sub ReadsErrorsWithoutUnitLine(ByVal intType As Integer, ByVal strName As String)
+        Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "DraveRa.nounit.txt")
+        IO.File.WriteAllLines(strFile, IO.File.ReadAllLines(DataFile(strName)).Where(Function(s) Not s.StartsWith("Error")))
+
+        Assert.IsTrue(frmMain.DefInstance.ReadMFile(CType(intType, MeasureFileType), strFile))
+        Assert.AreEqual(3.4, fErrorValue(10), 0.000005)
     End Sub
 
     ' The ND datum, the lowest target, is shown in the unit of the measurement, as the intervals

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
+Imports System.Linq
 
 ' Read machine parameters and old compensation tables: File > Read Parameters (ReadFile)
 ' and File > Read Compensation (mnuFileComp_Click) per controller type, with the windows they open
@@ -53,6 +54,11 @@ Public Class ParameterTests
     Private Function DataFile(ByVal strName As String) As String
         If strName.StartsWith("UnitTest") Then Return IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "data", strName)
         Return IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "data", "param", strName)
+    End Function
+
+    ' data/meas/meas.lst: targets 0 to 40 mm, spacing exponents 10 to 12 for the ND models
+    Private Function MeasFile() As String
+        Return IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "data", "meas", "meas.lst")
     End Function
 
     ' Choosing the type again clears what an earlier read left.
@@ -120,6 +126,7 @@ Public Class ParameterTests
             Assert.AreEqual("3000", frm.txtOffsetFanucNegative.Text)
             Assert.AreEqual(If(strType.StartsWith("Fanuc 16"), 1, 0), frm.cmbRefDir.SelectedIndex)
         End If
+        If strType.StartsWith("Fanuc 16") Then Assert.AreEqual(1, F16Par(1).shtReverseRefComp)
     End Sub
 
     <Test>
@@ -209,6 +216,75 @@ Public Class ParameterTests
         Assert.AreEqual(0, dblPoints(0), 0.000001)
         Assert.AreEqual(0.002, dblPoints(1), 0.000001)
         Assert.AreEqual(0.007, dblPoints(3), 0.000001)
+    End Sub
+
+    ' An ND 7xx 64-point table whose spacing exponent (14) lies past the list for the measurement
+    ' (10 to 12): the list goes on up to it, each exponent once, and it is selected, whether the
+    ' table is read after the measurement or before it.
+    <TestCase(True)>
+    <TestCase(False)>
+    Public Sub HeidenhainNd7xxSpacingPastList(ByVal blnMeasurementFirst As Boolean)
+        Dim strCopy As String = IO.Path.Combine(IO.Path.GetTempPath(), "nd760_comp64.txt")
+        IO.File.WriteAllText(strCopy, IO.File.ReadAllText(DataFile("nd760_comp64.txt")).Replace("=     10", "=     14"))
+        ChooseType("Heidenhain ND 7xx")
+        frm.cmbH7Model.SelectedIndex = 2 ' ND-760, 64 points
+        Dim cmb As ComboBox = frm.cmbH7Interval
+        cmb.Items.Clear()
+
+        If blnMeasurementFirst Then Assert.IsTrue(frm.ReadMFile(MeasureFileType.List, MeasFile()))
+        CollectionAssert.IsEmpty(ReadCompWith(strCopy))
+        If Not blnMeasurementFirst Then Assert.IsTrue(frm.ReadMFile(MeasureFileType.List, MeasFile()))
+
+        Assert.AreEqual(New Integer() {10, 11, 12, 13, 14}, Enumerable.Range(0, cmb.Items.Count).Select(Function(i) VB6.GetItemData(cmb, i)).ToArray())
+        Assert.AreEqual(14, VB6.GetItemData(cmb, cmb.SelectedIndex))
+    End Sub
+
+    ' A 200-point table has no spacing exponent: it puts none in the list of the 64-point models.
+    <Test>
+    Public Sub HeidenhainNd2xx200KeepsSpacingList()
+        ChooseType("Heidenhain ND 2xx B")
+        frm.cmbH2Model.SelectedIndex = 5 ' ND-281 B, 200 points
+        H2Table.Dist = 0 ' as before any 64-point table
+        frm.cmbH2Interval.Items.Clear()
+
+        CollectionAssert.IsEmpty(ReadCompWith(DataFile("nd281_comp200.txt")))
+        Assert.AreEqual(0, frm.cmbH2Interval.Items.Count)
+    End Sub
+
+    ' A 200-point table written in inch: the table holds the interval in mm, as its datum.
+    <TestCase("Heidenhain ND 2xx B", 5, "nd281_comp200.txt")>
+    <TestCase("Heidenhain ND 7xx", 3, "nd760_comp200.txt")>
+    Public Sub HeidenhainNd200InInch(ByVal strType As String, ByVal intModel As Integer, ByVal strFile As String)
+        Dim strCopy As String = IO.Path.Combine(IO.Path.GetTempPath(), strFile)
+        IO.File.WriteAllText(strCopy, IO.File.ReadAllText(DataFile(strFile)).Replace("      MM", "      IN"))
+        ChooseType(strType)
+        If strType = "Heidenhain ND 7xx" Then frm.cmbH7Model.SelectedIndex = intModel Else frm.cmbH2Model.SelectedIndex = intModel
+
+        CollectionAssert.IsEmpty(ReadCompWith(strCopy))
+        Assert.IsTrue(gblnMachineIsInch)
+        If strType = "Heidenhain ND 7xx" Then
+            Assert.AreEqual(-5 * 25.4, H7Table.Datum, 0.000001)
+            Assert.AreEqual(2.5 * 25.4, H7Table.interval, 0.000001)
+        Else
+            Assert.AreEqual(-5 * 25.4, H2Table.Datum, 0.000001)
+            Assert.AreEqual(2.5 * 25.4, H2Table.interval, 0.000001)
+        End If
+    End Sub
+
+    ' Clearing the reference point and leaving the box seeds no datum; a number does.
+    <Test>
+    Public Sub HeidenhainTncReferenceSeedsDatum()
+        Dim leave As Reflection.MethodInfo = GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        ChooseType("Heidenhain TNC 426/430, iTNC530")
+        frm.cmbHHtnc.SelectedIndex = 8 ' table 9, empty
+        frm.txtHHdatum.Text = "-5"
+
+        frm.txtRefPointValue.Text = ""
+        leave.Invoke(frm.txtRefPointValue, {EventArgs.Empty})
+        Assert.AreEqual("-5", frm.txtHHdatum.Text)
+        frm.txtRefPointValue.Text = "12.5"
+        leave.Invoke(frm.txtRefPointValue, {EventArgs.Empty})
+        Assert.AreEqual(-12.5, String2Double(frm.txtHHdatum.Text), 0.000001)
     End Sub
 
     <Test>

@@ -427,7 +427,7 @@ Partial Module CalcModule
         FileOpen(P, fName, OpenMode.Input)
         Do While Not EOF(P)
             ' The file is read one character at a time and split at line feeds. A carriage return
-            ' stays on the line, and lines of one character or less are skipped.
+            ' stays on the line, and blank lines are skipped.
             LineTmp = InputString(P, 1)
             'If we dont have the end, add letter by letter
             If LineTmp <> vbLf Then
@@ -436,7 +436,7 @@ Partial Module CalcModule
                 'last part of string reached
                 'add the last part until linefeed
                 Datun = Datun & LineTmp
-                If VB.Len(Datun) > 1 Then
+                If Datun.Trim() <> "" Then
                     'count lines for a few checks
                     C = C + 1
                     ' PA starts at 0, so a file with no position unit line is treated as mm.
@@ -495,6 +495,8 @@ Partial Module CalcModule
                     ElseIf InStr(Datun, ReadTable) > 0 Then
                         'The reading faze has begun
                         prevRun = -1
+                        ' Without an error unit line, errors are in the position unit.
+                        If UnityFactor = 0.0 Then UnityFactor = 1.0
                     ElseIf prevRun Then
                         'read the unchecked line
                         'We now have to be carefull that excess spaces and tabs removed and separation unified

@@ -345,8 +345,8 @@ MSGerror:
                 strMemory = strMemory & c
             Else
                 strMemory = strMemory & c
-                ' A line of only the line feed is skipped.
-                If Len(strMemory) > 1 Then
+                ' A blank line is skipped.
+                If strMemory.Trim() <> "" Then
                     shtCount = shtCount + 1
                     '<<<Position units>>>
                     If InStr(strMemory, strMUnit) > 0 Then
@@ -404,6 +404,8 @@ MSGerror:
                         InStr(strMemory, strHead(2)) > 0 Then
                         ' Rows only count as data after the header row has set p.
                         p = -1
+                        ' Without an error units line, errors are in the position unit.
+                        If dblCorrectUnit = 0 Then dblCorrectUnit = 1
                     Else
                         If p <> 0 Then
                             j = 1

@@ -102,6 +102,7 @@ Module F16
         Dim shtPEPosition As Short, sngPEInterval As Single
         Dim shtPEMagnifier As Short, sngPEDMUnit As Single
         Dim shtCompSum As Short
+        Dim shtShift As Short
         Dim slFreeParamAreaAverage As SortedList
         Dim slFreeParamAreaNegative As SortedList
         Dim slFreeParamAreaPositive As SortedList
@@ -181,6 +182,14 @@ Module F16
             sngPEInterval = F16Par(shtAxisNumber - 1).sngInterval
             shtPEMagnifier = F16Par(shtAxisNumber - 1).shtMagnifier
             sngPEDMUnit = F16Par(shtAxisNumber - 1).sngDMUnit
+            If CompType = CompensationType.Negative Then
+                ' The old negative table starts at 3626, and ReadCompensationFileF16 puts its
+                ' parameter 23000 at index 0. It has the positive table's length and reference.
+                shtShift = F16Par(shtAxisNumber - 1).shtStartPointNrNegative - 3000 - shtStartNum
+                shtStartNum = shtStartNum + shtShift
+                shtEndNum = shtEndNum + shtShift
+                shtPEPosition = shtPEPosition + shtShift
+            End If
             For j = 1 To UBound(sngArrBias)
                 shtCompSum = 0
                 For i = shtStartNum To shtEndNum
@@ -928,6 +937,17 @@ Module F16
                         End If
                     Next i
                     blnSuccess = True
+                ElseIf obj = 3627 Then
+                    ' The reverse reference compensation of bidirectional axes, which the new
+                    ' value adds to.
+                    For i = 0 To F16Parameters.Length - 1
+                        If F16Parameters(i).blnBidirection = True Then
+                            shtNumComp = ReadFanucParameter(s, i + 1)
+                            If shtNumComp Is Nothing = False Then
+                                F16Parameters(i).shtReverseRefComp = Convert.ToInt16(shtNumComp, System.Globalization.CultureInfo.InvariantCulture)
+                            End If
+                        End If
+                    Next i
                 ElseIf obj = SERVO_SPEED_GAIN_ABO_ABE_ABG Then
                     For i = 0 To F16Parameters.Length - 1
                         strSpeedGainSw = ReadFanucParameter(s, i + 1)
@@ -944,8 +964,8 @@ Module F16
                 s = streamtxt.ReadLine()
             Loop Until s Is Nothing
             streamtxt.Close()
-            ' True once 1001, 1004, 1820, 3620 to 3624, 3626 or 9922 was seen; 1006 and 3605 alone
-            ' do not set it.
+            ' True once 1001, 1004, 1820, 3620 to 3624, 3626 or 9922 was seen; 1006, 3605 and 3627
+            ' alone do not set it.
             ReadParameterFileF16 = blnSuccess
             Application.DoEvents()
         Catch ex As Exception

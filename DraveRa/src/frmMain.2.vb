@@ -493,7 +493,7 @@ cmbInterval_ErrorHandler:
                         cmbH7Interval.Items.Add(New VB6.ListBoxItem(VB6.Format(Interval, Bfmt), n))
                         Interval = Interval * 2
                         n = n + 1
-                    Loop Until H7Table.Dist <= n
+                    Loop Until H7Table.Dist < n
                 End If
             End If
             For i = 0 To cmbH7Interval.Items.Count - 1

@@ -512,9 +512,9 @@ L1:
 			' falls outside 1..9 and is skipped.
 			i = CShort(Val(cmbHHtnc.Text))
 			If (i >= 1 And i <= 9) Then
-				' The datum is only seeded while the selected table is still empty. A reference of
-				' 125.5 then gives a datum of -125.5.
-				If TNCtable(i).Count = 0 Then
+				' The datum is only seeded while the selected table is still empty and the box holds
+				' a number. A reference of 125.5 then gives a datum of -125.5.
+				If TNCtable(i).Count = 0 And IsNumeric(txtRefPointValue.Text) Then
 					txtHHdatum.Text = -CDbl(txtRefPointValue.Text)
 				End If
 			End If

@@ -347,9 +347,9 @@ ErrorHandlerResume:
                     index = index + 1
                 Loop While index <= mintMeasExpEnd
             ElseIf H7Table.Dist > mintMeasExpEnd Then
-                ' An exponent above the end appends entries counting up from mintMeasExpStart+1
-                ' while Dist is still greater.
-                index = mintMeasExpStart
+                ' An exponent above the end appends the entries after the last listed one up to
+                ' Dist.
+                index = VB6.GetItemData(cmbH7Interval, cmbH7Interval.Items.Count - 1)
                 If H7Table.Dist > index Then
                     index = index + 1
                     dblDistance = (2 ^ index) / 1000.0#
@@ -358,7 +358,7 @@ ErrorHandlerResume:
                         cmbH7Interval.Items.Add(New VB6.ListBoxItem(VB6.Format(dblDistance, Bfmt), index))
                         dblDistance = dblDistance * 2
                         index = index + 1
-                    Loop While H7Table.Dist > index
+                    Loop While H7Table.Dist >= index
                 End If
             End If
         End If
@@ -504,10 +504,11 @@ ErrorHandlerResume:
         'lettura del passo tra i punti
         strString = LineInput(hFCompFile)
         strSubString = Mid(strString, 17, 13)
-        ' The interval is stored as read from columns 17-29; unlike the datum and points, it is
-        ' not multiplied by 25.4.
+        ' The box shows the interval as read from columns 17-29; the table keeps it in mm, as
+        ' the datum and points.
         H7Table.interval = Val(strSubString)
         txtH7Interval.Text = VB6.Format(H7Table.interval, Bfmt)
+        If blnCorrectFileFormat Then H7Table.interval = H7Table.interval * 25.4
         'troncamento terzo decimale (il formato bin dell'ND720 p inferiore ai .001 mm
         'letura del punto di partenza della tabella di compensazione
         strString = LineInput(hFCompFile)

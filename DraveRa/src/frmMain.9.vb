@@ -166,7 +166,7 @@ ShowError:
           Loop Until intI > mintMeasExpEnd
         ElseIf H2Table.Dist > mintMeasExpEnd Then
           'Old com file (no values between)
-          intI = mintMeasExpStart
+          intI = CShort(VB6.GetItemData(cmbH2Interval, cmbH2Interval.Items.Count - 1))
           If H2Table.Dist > intI Then
             intI = CShort(intI + 1)
             sngValue = 2 ^ intI / 1000
@@ -175,7 +175,7 @@ ShowError:
               cmbH2Interval.Items.Add(New VB6.ListBoxItem(VB6.Format(sngValue, Bfmt), intI))
               sngValue *= 2
               intI = CShort(intI + 1)
-            Loop Until H2Table.Dist <= intI
+            Loop Until H2Table.Dist < intI
           End If
         End If
 
@@ -320,8 +320,10 @@ ShowError:
         ' below works from H2Table.Dist, which this function does not set.
         H2Table.interval = Val(strUnit)
         txtH2Interval.Text = VB6.Format(H2Table.interval, Bfmt)
-        ' The interval list is rebuilt only when the model list has an even number of entries.
-        If cmbH2Model.Items.Count Mod 2 = 0 Then
+        ' The table keeps the interval in mm, as the datum and points.
+        If blnUnitIsInch Then H2Table.interval = H2Table.interval * 25.4
+        ' The exponent list belongs to the 64-point models, at the even indices.
+        If cmbH2Model.SelectedIndex Mod 2 = 0 Then
           If (cmbH2Interval.Items.Count = 0) Or ((cmbH2Interval.Items.Count = 1) And (H2Table.Dist > 0)) Then
             'First definition of interval
             cmbH2Interval.Items.Clear()
