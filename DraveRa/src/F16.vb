@@ -182,7 +182,7 @@ Module F16
             sngPEInterval = F16Par(shtAxisNumber - 1).sngInterval
             shtPEMagnifier = F16Par(shtAxisNumber - 1).shtMagnifier
             sngPEDMUnit = F16Par(shtAxisNumber - 1).sngDMUnit
-            If CompType = CompensationType.Negative Then
+            If CompType = CompensationType.Negative And F16Par(shtAxisNumber - 1).shtStartPointNrNegative >= 3000 Then
                 ' The old negative table starts at 3626, and ReadCompensationFileF16 puts its
                 ' parameter 23000 at index 0. It has the positive table's length and reference.
                 shtShift = F16Par(shtAxisNumber - 1).shtStartPointNrNegative - 3000 - shtStartNum
