@@ -70,8 +70,7 @@ Public Class MeasurementTests
         Next i
     End Sub
 
-    ' Blank lines in a Jena file, after the title and between data rows, are passed over.
-    ' The lines end in CR LF.
+    ' Blank lines after the title and between data rows are passed over; the lines end in CR LF.
     <TestCase(CInt(MeasureFileType.Jena), "meas_jena.txt")>
     <TestCase(CInt(MeasureFileType.HP5529), "meas_hp5529.txt")>
     <TestCase(CInt(MeasureFileType.AsciiE1733A), "meas_e1733a.txt")>

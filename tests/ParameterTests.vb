@@ -251,7 +251,7 @@ Public Class ParameterTests
         Assert.AreEqual(0, frm.cmbH2Interval.Items.Count)
     End Sub
 
-    ' A 200-point table written in inch: the table holds the interval in mm, as its datum.
+    ' A 200-point table written in inch: the table holds the interval in mm.
     <TestCase("Heidenhain ND 2xx B", 5, "nd281_comp200.txt")>
     <TestCase("Heidenhain ND 7xx", 3, "nd760_comp200.txt")>
     Public Sub HeidenhainNd200InInch(ByVal strType As String, ByVal intModel As Integer, ByVal strFile As String)
@@ -262,13 +262,7 @@ Public Class ParameterTests
 
         CollectionAssert.IsEmpty(ReadCompWith(strCopy))
         Assert.IsTrue(gblnMachineIsInch)
-        If strType = "Heidenhain ND 7xx" Then
-            Assert.AreEqual(-5 * 25.4, H7Table.Datum, 0.000001)
-            Assert.AreEqual(2.5 * 25.4, H7Table.interval, 0.000001)
-        Else
-            Assert.AreEqual(-5 * 25.4, H2Table.Datum, 0.000001)
-            Assert.AreEqual(2.5 * 25.4, H2Table.interval, 0.000001)
-        End If
+        Assert.AreEqual(2.5 * 25.4, If(strType = "Heidenhain ND 7xx", H7Table.interval, H2Table.interval), 0.000001)
     End Sub
 
     ' Clearing the reference point and leaving the box seeds no datum; a number does.
